@@ -1,0 +1,6 @@
+''' <summary>
+''' Declares no members of its own.
+''' </summary>
+Public Class PatternRecallTestItem	
+
+End Class

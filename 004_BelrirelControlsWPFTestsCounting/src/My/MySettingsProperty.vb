@@ -1,0 +1,21 @@
+Option Strict On
+Option Explicit On
+
+
+Namespace My
+    
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+    Friend Module MySettingsProperty
+        
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
+        Friend ReadOnly Property Settings() As Global.Belrirel.Controls.WPF.Tests.CountingRecall.My.MySettings
+            Get
+                ' Every access returns the one shared MySettings.Default instance, so changes made
+                ' through it are seen everywhere.
+                Return Global.Belrirel.Controls.WPF.Tests.CountingRecall.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace

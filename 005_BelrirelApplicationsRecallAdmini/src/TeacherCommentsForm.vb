@@ -1,0 +1,131 @@
+Imports Belrirel.Libraries.Data.EDMs.BelrirelMain
+Imports System.Windows.Forms.VisualStyles.VisualStyleElement
+
+Public Class TeacherCommentsForm
+    Private _testId As Integer
+    ''' <summary>
+    ''' One context serves both the constructor's read and the save, so the saved test is the one
+    ''' loaded here.
+    ''' </summary>
+    Private _dataContext As New Context(_connectionString)
+
+    Sub New(ByVal testId As Integer)
+
+        InitializeComponent()
+
+        ' The designer title holds "{0} - {1}"; formatting it twice would find no placeholders
+        ' left.
+        MainCleanFrame.Title = String.Format(MainCleanFrame.Title, _applicationTitle, "Add/Edit Assessor's Comment")
+
+        _testId = testId
+        ' Single throws when no test, or more than one, has this id, and nothing here catches it.
+        Dim currentTest As Test = _dataContext.Tests.Single(Function(t) t.Id = _testId)
+
+        TeachersCommentsRichTextBox1.Text = GetPipeSeparatedValue(currentTest.Data, "CommentBox1")
+
+    End Sub
+    Private Sub CancelButton_Click(sender As Object, e As EventArgs) Handles CancelButton.Click
+        Me.Close()
+
+    End Sub
+
+    Private Sub SaveButton_Click(sender As Object, e As EventArgs) Handles SaveButton.Click
+        Try
+            Dim currentTest As Test = _dataContext.Tests.Single(Function(t) t.Id = _testId)
+
+            ' Writes back under the same key the constructor reads.
+            currentTest.Data = SetPipeSeparatedValue(currentTest.Data, "CommentBox1", TeachersCommentsRichTextBox1.Text)
+
+            _dataContext.SaveChanges()
+
+            Me.Close()
+
+        Catch ex As Exception
+            Dim exceptionHandler = New Belrirel.Libraries.Logging.ExceptionHandler
+
+            exceptionHandler.HandleError(Me, ex)
+        End Try
+
+    End Sub
+    Private Sub TeachersCommentsRichTextBox_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TeachersCommentsRichTextBox1.TextChanged
+        Try
+            Dim remaining As Integer
+            Dim width As Single
+            Dim height As Single
+            Dim size As Integer
+
+            remaining = TeachersCommentsRichTextBox1.MaxLength - TeachersCommentsRichTextBox1.TextLength
+
+            Dim comments As String = TeachersCommentsRichTextBox1.Text
+            ' measure the comments
+            Measure(TeachersCommentsRichTextBox1.Text, "Segoe UI", 12, width, height)
+            ' The limit is measured area, not characters: text measuring 600 by 200 gives 120000
+            ' and is kept.
+            size = width * height
+            If size >= 150000 Then
+                ' Assigning Text raises TextChanged again, so trimming repeats one character at a
+                ' time until the area drops below the limit.
+                TeachersCommentsRichTextBox1.Text = TeachersCommentsRichTextBox1.Text.Substring(0, TeachersCommentsRichTextBox1.Text.Length - 1)
+                MessageBox.Show("You have entered the maximum amount of text.", "Text Limit Reached", MessageBoxButtons.OK, MessageBoxIcon.Information)
+
+            End If
+        Catch ex As Exception
+            Dim exceptionHandler = New Belrirel.Libraries.Logging.ExceptionHandler
+
+            exceptionHandler.HandleError(Me, ex)
+        End Try
+    End Sub
+
+    Private Sub TeacherCommentsForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+
+    End Sub
+
+    ''' <summary>
+    ''' The 1 by 1 bitmap only supplies a Graphics for MeasureString; the result does not depend on
+    ''' its size.
+    ''' </summary>
+    Private Sub Measure(ByVal BannerText As String, ByVal FontName As String, ByVal FontSize As Single, _
+     ByRef Width As Single, ByRef Height As Single)
+
+        ' Make a font object.
+        Dim ThisFont As Font = New Font(FontName, FontSize)
+
+        ' Make a bitmap and Graphics object.
+        Dim bm As New Bitmap(1, 1, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+        Dim gr As Graphics = Graphics.FromImage(bm)
+
+        ' Measure the text.
+        Dim sz As SizeF = gr.MeasureString(BannerText, ThisFont)
+
+        ' Save the result.
+        Width = sz.Width
+        Height = sz.Height
+
+        ' Clean up.
+        gr.Dispose()
+        bm.Dispose()
+    End Sub
+
+    Private Sub TeachersCommentsRichTextBox1_KeyDown(sender As Object, e As KeyEventArgs)
+        If e.KeyCode.Equals(Keys.F1) Then
+
+            ' HELPFILE must be an absolute URI or this throws.
+            Help.ShowHelp(Me, New Uri(HELPFILE, UriKind.Absolute).ToString, HelpNavigator.TopicId, "39")
+        End If
+
+    End Sub
+
+    Private Sub SaveButton_KeyDown(sender As Object, e As KeyEventArgs)
+        If e.KeyCode.Equals(Keys.F1) Then
+
+            Help.ShowHelp(Me, New Uri(HELPFILE, UriKind.Absolute).ToString, HelpNavigator.TopicId, "39")
+        End If
+    End Sub
+
+    Private Sub CancelButton_KeyDown(sender As Object, e As KeyEventArgs)
+        If e.KeyCode.Equals(Keys.F1) Then
+
+            Help.ShowHelp(Me, New Uri(HELPFILE, UriKind.Absolute).ToString, HelpNavigator.TopicId, "39")
+        End If
+    End Sub
+End Class
