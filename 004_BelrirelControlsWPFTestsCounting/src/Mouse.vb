@@ -38,7 +38,7 @@ Public Class Mouse
     Private Shared Sub SetPositionBottomLeftCorner(ByVal sourceWindow As Window, ByVal targetWindow As Window)
 
         ' Place targetWindow at the bottom left corner of the screen sourceWindow is the most on
-        Dim workingArea As Drawing.Rectangle = GetScreen(sourceWindow).WorkingArea
+        Dim workingArea As System.Drawing.Rectangle = GetScreen(sourceWindow).WorkingArea
         Dim bottomLeft As Point = RealPixelsToWpf(sourceWindow, New Point(CDbl(workingArea.Left), CDbl(workingArea.Bottom)))
         targetWindow.Left = bottomLeft.X
         ' The top edge is found by subtracting ActualHeight, which is 0 until the target
