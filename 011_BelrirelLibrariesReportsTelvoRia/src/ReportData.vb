@@ -165,58 +165,58 @@ Partial Public Class ReportData
             ElseIf Between(96, 101, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "8:0-8:5"
-            ElseIf Between(101, 106, Months) = True Then
+            ElseIf Between(102, 107, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "8:6-8:11"
-            ElseIf Between(107, 112, Months) = True Then
+            ElseIf Between(108, 113, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "9:0-9:5"
-            ElseIf Between(113, 118, Months) = True Then
+            ElseIf Between(114, 119, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "9:6-9:11"
-            ElseIf Between(119, 124, Months) = True Then
+            ElseIf Between(120, 125, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "10:0-10:5"
-            ElseIf Between(125, 130, Months) = True Then
+            ElseIf Between(126, 131, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "10:6-10:11"
-            ElseIf Between(131, 136, Months) = True Then
+            ElseIf Between(132, 137, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "11:0-11:5"
-            ElseIf Between(137, 142, Months) = True Then
+            ElseIf Between(138, 143, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "11:6-11:11"
-            ElseIf Between(143, 148, Months) = True Then
+            ElseIf Between(144, 149, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "12:0-12:5"
-            ElseIf Between(149, 154, Months) = True Then
+            ElseIf Between(150, 155, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "12:6-12:11"
-            ElseIf Between(155, 160, Months) = True Then
+            ElseIf Between(156, 161, Months) = True Then
                 _standardScoreAgeBand = String.Empty
                 Return "13:0-13:5"
-            ElseIf Between(161, 166, Months) = True Then
+            ElseIf Between(162, 167, Months) = True Then
                 _standardScoreAgeBand = ">13:5"
                 Return "13:6-13:11"
-            ElseIf Between(167, 172, Months) = True Then
+            ElseIf Between(168, 173, Months) = True Then
                 _standardScoreAgeBand = ">13:5"
                 Return "14:0-14:5"
-            ElseIf Between(173, 178, Months) = True Then
+            ElseIf Between(174, 179, Months) = True Then
                 _standardScoreAgeBand = ">13:5"
                 Return "14:6-14:11"
-            ElseIf Between(179, 184, Months) = True Then
+            ElseIf Between(180, 185, Months) = True Then
                 _standardScoreAgeBand = ">13:5"
                 Return "15:0-15:5"
-            ElseIf Between(185, 190, Months) = True Then
+            ElseIf Between(186, 191, Months) = True Then
                 _standardScoreAgeBand = ">13:5"
                 Return "15:6-15:11"
-            ElseIf Between(191, 196, Months) = True Then
+            ElseIf Between(192, 197, Months) = True Then
                 _standardScoreAgeBand = ">13:5"
                 Return "16:0-16:5"
-            ElseIf Between(197, 202, Months) = True Then
+            ElseIf Between(198, 203, Months) = True Then
                 _standardScoreAgeBand = ">13:5"
                 Return "16:6-16:11"
-            ElseIf Months > 202 Then
+            ElseIf Months > 203 Then
                 _standardScoreAgeBand = ">13:5"
                 Return ">16:11"
             End If
