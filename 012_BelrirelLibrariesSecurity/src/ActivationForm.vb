@@ -153,7 +153,7 @@ Friend Class ActivationForm
                         ' ShowOfflineActivation.
                         Me.Cursor = Cursors.WaitCursor
 
-                        If GetIsNetworkAvailable("https://www.vendor.example") Then
+                        If GetIsNetworkAvailable(My.Settings.ProductControlServiceAddress) Then
                             ' The outcome arrives through the ActivateResult event, handled by
                             ' RegisterResult.
                             _activation.Activate(SerialNumberTextBox.Text, _clientId, LicenceeTextBox.Text, String.Format("{0} @ {1}", InstitutionTextBox.Text, PostcodeTextBox.Text), EmailTextBox.Text, _product)
@@ -278,6 +278,10 @@ Friend Class ActivationForm
 
             End Select
 
+            If message <> "" Then
+                MessageBox.Show(message, _product, MessageBoxButtons.OK, icon)
+            End If
+
         End If
 
     End Sub
@@ -323,7 +327,7 @@ Friend Class ActivationForm
 
             ActivationCompletedPanel.Enabled = True
             ActivationCompletedPanel.BringToFront()
-            OfflineActivationPanel.Enabled = False
+            OnlineActivationPanel.Enabled = False
 
             ExitResult = _activationSettings
 
