@@ -3,7 +3,7 @@
 ''' design time.
 ''' </summary>
 <System.ComponentModel.Designer("System.Windows.Forms.Design.ParentControlDesigner, System.Design", GetType(System.ComponentModel.Design.IDesigner))> _
-Public Class AdvancedCleanFrame
+Public Class CleanFrame
 
     Public Sub New()
         MyBase.New()
@@ -114,6 +114,40 @@ Public Class AdvancedCleanFrame
         End Set
     End Property
 
+    Private _highlightColor As Color = Color.Black
+    <System.ComponentModel.Category("Appearance"), System.ComponentModel.Description("Sets and gets color of controls top/left border.")> _
+    Public Property HighlightColor() As Color
+        Get
+            Return Me._highlightColor
+        End Get
+        Set(ByVal Value As Color)
+            Me._highlightColor = Value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    Private _shadowColor As Color = Color.Black
+    <System.ComponentModel.Category("Appearance"), System.ComponentModel.Description("Sets and gets color of controls bottom/right border.")> _
+    Public Property ShadowColor() As Color
+        Get
+            Return Me._shadowColor
+        End Get
+        Set(ByVal Value As Color)
+            Me._shadowColor = Value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Draws the border in the 2 px strip left around the caption panel.
+    ''' </summary>
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
+        System.Windows.Forms.ControlPaint.DrawBorder(e.Graphics, Me.ClientRectangle, _
+            Me._highlightColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, Me._highlightColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, _
+            Me._shadowColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, Me._shadowColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid)
+    End Sub
+
     Private Sub BelrirelFrame_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call BelrirelFrame_Resize(sender, e)
     End Sub
@@ -147,7 +181,7 @@ Public Class AdvancedCleanFrame
         RaiseEvent CleanFrameResize(sender, e)
     End Sub
 
-    Private Sub lblText_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblText.MouseDown, lblText.MouseDown
+    Private Sub lblText_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblText.MouseDown
         RaiseEvent TitleBarMouseDown(sender, e)
     End Sub
 

@@ -32,9 +32,21 @@ Public Class AdvancedMessageBox
             Dim stringBuilder As StringBuilder = New StringBuilder
             With stringBuilder
                 .AppendLine("Message")
+                .AppendLine(_exception.Message)
+                .AppendLine("Inner Exception")
+                .AppendLine(_exception.InnerException)
+                .AppendLine("Stack Trace")
+                .AppendLine(_exception.StackTrace)
+                .AppendLine("Target Site")
+                .AppendLine(_exception.TargetSite)
             End With
+            DetailedInformationRichTextBox.Text = stringBuilder.ToString
         End If
 
+    End Sub
+
+    Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
+        Me.Close()
     End Sub
 
     Public Overloads Sub Dispose()

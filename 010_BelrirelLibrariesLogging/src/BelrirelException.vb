@@ -165,11 +165,11 @@ Public Class BelrirelException
         ' Relies on BaseDirectory ending in a path separator, so "Logs\" becomes a subfolder
         ' beside the application.
         Dim fileDirectory As String = AppDomain.CurrentDomain.BaseDirectory & "Logs\"
-        ' Date parts are not zero-padded, so hour 9 and minute 5 give "95". Errors logged in the
-        ' same minute get the same filename, and the later one replaces the earlier file.
+        ' Errors logged in the same minute get the same filename, and the later one replaces the
+        ' earlier file.
         Dim filename As String = "Exception " & Date.Now.Year.ToString & "-" & _
             Date.Now.Month.ToString & "-" & Date.Now.Day.ToString & " " & _
-            Date.Now.Hour.ToString & Date.Now.Minute.ToString & ".xml"
+            Date.Now.Hour.ToString("00") & Date.Now.Minute.ToString("00") & ".xml"
         Dim streamWriter As StreamWriter
         Dim xmlSerializer As XmlSerializer
 
@@ -257,9 +257,15 @@ Public Class BelrirelException
 
     End Function
 
+    ''' <summary>
+    ''' Appends the text to the day's debug file beside the exception logs.
+    ''' </summary>
     Public Sub SaveDebugInfo(debugInfo As String)
         Try
-
+            Dim fileDirectory As String = AppDomain.CurrentDomain.BaseDirectory & "Logs\"
+            Directory.CreateDirectory(fileDirectory)
+            File.AppendAllText(fileDirectory & "Debug " & Date.Now.Year.ToString & "-" & _
+                Date.Now.Month.ToString & "-" & Date.Now.Day.ToString & ".txt", debugInfo & Environment.NewLine)
         Catch ex As Exception
             ' Do nothing
         End Try

@@ -168,10 +168,22 @@ Public Class ExceptionReportForm
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Sends the exception, as XML, to the report address through the mail server that the
+    ''' settings name.
+    ''' </summary>
     Private Sub EmailExceptionReportButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EmailExceptionReportButton.Click
 
         Try
+            Dim report As New System.IO.StringWriter
+            Dim xmlSerializer As New XmlSerializer(GetType(GenericException))
+            xmlSerializer.Serialize(report, Me._genericException)
 
+            Using message As New System.Net.Mail.MailMessage(My.Settings.ExceptionReportEmailAddress, My.Settings.ExceptionReportEmailAddress, Me.Text, report.ToString)
+                Using smtpClient As New System.Net.Mail.SmtpClient(My.Settings.SmtpServer, My.Settings.SmtpPort)
+                    smtpClient.Send(message)
+                End Using
+            End Using
         Catch ex As Exception
             MsgBox(String.Format("Your message failed to send. {0}", ex.Message), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
         End Try

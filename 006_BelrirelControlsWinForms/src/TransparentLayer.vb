@@ -1,0 +1,53 @@
+''' <summary>
+''' An overlay that lets what lies behind it show through but still takes the mouse, so it can
+''' serve as a drag bar or block clicks to the controls it covers. Opacity (0 to 100) tints it
+''' with its ForeColor; at 0 nothing is added to what shows through.
+''' </summary>
+Public Class TransparentLayer
+    Inherits System.Windows.Forms.Control
+
+    Public Sub New()
+        Me.SetStyle(System.Windows.Forms.ControlStyles.SupportsTransparentBackColor, True)
+        Me.BackColor = Color.Transparent
+    End Sub
+
+    Private _opacity As Integer
+    <System.ComponentModel.Category("Appearance"), System.ComponentModel.Description("How much of the fore colour is laid over what shows through, from 0 (none) to 100.")> _
+    Public Property Opacity() As Integer
+        Get
+            Return Me._opacity
+        End Get
+        Set(ByVal Value As Integer)
+            Me._opacity = Value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Paints the parent's background, then the siblings that lie behind the layer, bottom one
+    ''' first, so the layer looks see-through.
+    ''' </summary>
+    Protected Overrides Sub OnPaintBackground(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaintBackground(e)
+        If Me.Parent Is Nothing Then Exit Sub
+        For i As Integer = Me.Parent.Controls.Count - 1 To Me.Parent.Controls.GetChildIndex(Me) + 1 Step -1
+            Dim behind As System.Windows.Forms.Control = Me.Parent.Controls(i)
+            If behind.Visible AndAlso behind.Width > 0 AndAlso behind.Height > 0 AndAlso behind.Bounds.IntersectsWith(Me.Bounds) Then
+                Using image As New Bitmap(behind.Width, behind.Height)
+                    behind.DrawToBitmap(image, New Rectangle(Point.Empty, behind.Size))
+                    e.Graphics.DrawImage(image, behind.Left - Me.Left, behind.Top - Me.Top)
+                End Using
+            End If
+        Next
+    End Sub
+
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        If Me._opacity > 0 Then
+            Using brush As New SolidBrush(Color.FromArgb(Me._opacity * 255 \ 100, Me.ForeColor))
+                e.Graphics.FillRectangle(brush, Me.ClientRectangle)
+            End Using
+        End If
+        MyBase.OnPaint(e)
+    End Sub
+
+End Class
