@@ -76,7 +76,7 @@ Public Class WpfScriptedAnimation
     ''' </summary>
     Public ReadOnly Property CurrentState As ClockState
         Get
-            Return Storyboard.GetCurrentState()
+            Return Storyboard.GetCurrentState(DirectCast(_parent, FrameworkElement))
         End Get
     End Property
 
@@ -85,7 +85,7 @@ Public Class WpfScriptedAnimation
     ''' </summary>
     Public ReadOnly Property CurrentTime As TimeSpan
         Get
-            Return Storyboard.GetCurrentTime()
+            Return Storyboard.GetCurrentTime(DirectCast(_parent, FrameworkElement))
         End Get
     End Property
 
@@ -94,7 +94,7 @@ Public Class WpfScriptedAnimation
     ''' </summary>
     Public ReadOnly Property CurrentProgress As Double
         Get
-            Return Storyboard.GetCurrentProgress()
+            Return Storyboard.GetCurrentProgress(DirectCast(_parent, FrameworkElement))
         End Get
     End Property
 
@@ -103,7 +103,7 @@ Public Class WpfScriptedAnimation
     ''' </summary>
     Public ReadOnly Property IsPaused As Boolean
         Get
-            Return Storyboard.GetIsPaused()
+            Return Storyboard.GetIsPaused(DirectCast(_parent, FrameworkElement))
         End Get
     End Property
 
@@ -127,8 +127,8 @@ Public Class WpfScriptedAnimation
     ''' <returns>Success or failure</returns>
     Public Function [Resume]() As Boolean
         ' Returns False when the storyboard is not paused, leaving it untouched.
-        If Storyboard.GetIsPaused = True Then
-            Storyboard.Resume()
+        If Storyboard.GetIsPaused(DirectCast(_parent, FrameworkElement)) = True Then
+            Storyboard.Resume(DirectCast(_parent, FrameworkElement))
             Return True
         End If
         Return False
@@ -156,7 +156,7 @@ Public Class WpfScriptedAnimation
     ''' Pause the storyboard and timers
     ''' </summary>
     Public Sub Pause()
-        _storyboard.Pause()
+        _storyboard.Pause(DirectCast(_parent, FrameworkElement))
     End Sub
 
     ''' <summary>
@@ -170,7 +170,7 @@ Public Class WpfScriptedAnimation
     ''' Stop the storyboard and timers
     ''' </summary>
     Public Sub [Stop]()
-        Storyboard.Stop()
+        Storyboard.Stop(DirectCast(_parent, FrameworkElement))
     End Sub
 
     ''' <summary>
@@ -767,7 +767,7 @@ Public Class WpfScriptedAnimation
     End Sub
 
     Private Sub SizeAnimationCompleted(sender As Object, e As EventArgs)
-        RaiseEvent MoveToCompleted(Storyboard.GetTargetName(DirectCast(sender, DoubleAnimationUsingKeyFrames)))
+        RaiseEvent ResizeCompleted(Storyboard.GetTargetName(DirectCast(sender, DoubleAnimationUsingKeyFrames)))
     End Sub
 
 #End Region

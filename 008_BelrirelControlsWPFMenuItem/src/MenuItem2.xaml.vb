@@ -11,8 +11,8 @@ Partial Public Class MenuItem2
     ''' Selects which status image RightImageSource loads.
     ''' </summary>
     Public Enum TestStatusImage
-        Cross
-        Tick
+        InfoImage
+        SuccessImage
     End Enum
 
     Public Enum MenuItemAppearance
@@ -26,7 +26,7 @@ Partial Public Class MenuItem2
 
 #Region "Public Events"
 
-    Public Event Click(ByVal sender, ByVal e As RoutedEventArgs)
+    Public Event Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
     Public Event PropertyChanged(sender As Object, e As System.ComponentModel.PropertyChangedEventArgs) Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
 
 #End Region
@@ -237,14 +237,14 @@ Partial Public Class MenuItem2
 
             _bitMapImage = New BitmapImage()
             _bitMapImage.BeginInit()
-            ' Only Cross and Tick set UriSource. Any other value leaves it unset, and
+            ' Only InfoImage and SuccessImage set UriSource. Any other value leaves it unset, and
             ' BitmapImage.EndInit then throws because it needs a UriSource or a StreamSource.
             Select Case value
-                Case TestStatusImage.Cross
+                Case TestStatusImage.InfoImage
                     ' Pack URIs name the assembly, so these images load only while it builds
                     ' as Belrirel.Controls.WPF.MenuItem with the PNGs included as resources.
                     _bitMapImage.UriSource = New Uri("pack://application:,,,/Belrirel.Controls.WPF.MenuItem;component/Resources/Graphics/Red2Cross.png")
-                Case TestStatusImage.Tick
+                Case TestStatusImage.SuccessImage
                     _bitMapImage.UriSource = New Uri("pack://application:,,,/Belrirel.Controls.WPF.MenuItem;component/Resources/Graphics/Green2Tick.png")
             End Select
             ' The bitmap is decoded at 45 pixels wide to keep it small. With no

@@ -7,7 +7,7 @@ Partial Public Class MenuItem3
 
 #Region "Public Events"
 
-    Public Event Clicked(ByVal sender, ByVal e As RoutedEventArgs)
+    Public Event Clicked(ByVal sender As Object, ByVal e As RoutedEventArgs)
     Public Event PropertyChanged(sender As Object, e As System.ComponentModel.PropertyChangedEventArgs) Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
 
 #End Region
