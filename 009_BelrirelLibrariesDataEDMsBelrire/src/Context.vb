@@ -26,6 +26,7 @@ Public Class Context
     Private ReadOnly _connectionString As String
     Private ReadOnly _entries As New Dictionary(Of Type, Dictionary(Of String, Entry))
     Private ReadOnly _added As New List(Of EntityObject)
+    Private ReadOnly _deleted As New List(Of EntityObject)
 
     Public Sub New(ByVal connectionString As String)
         Dim parts = connectionString.Split(New Char() {"|"c}, 2)
@@ -59,8 +60,13 @@ Public Class Context
         Tests.AddObject(test)
     End Sub
 
+    ''' <summary>Marks a row that was read for removal at the next SaveChanges.</summary>
+    Public Sub DeleteObject(ByVal entity As EntityObject)
+        If Not _deleted.Contains(entity) Then _deleted.Add(entity)
+    End Sub
+
     ''' <summary>
-    ''' Writes in one transaction the added objects, the Tests and Results added through person.Tests
+    ''' Writes in one transaction the added objects, the removed rows, the Tests and Results added through person.Tests
     ''' and test.Results, and every changed field. Returns the number of rows written.
     ''' </summary>
     Public Function SaveChanges() As Integer
@@ -81,6 +87,13 @@ Public Class Context
             For Each resource In Pending(Enumerable.Empty(Of Resource)())
                 Insert(connection, transaction, resource, inserted)
             Next
+            ' Results go before their tests and tests before their people, as the foreign keys ask.
+            For Each entity In _deleted.OrderBy(Function(e) Array.IndexOf({GetType(Result), GetType(Test), GetType(Person), GetType(Resource)}, e.GetType()))
+                Dim type = entity.GetType()
+                Execute(connection, transaction, String.Format("DELETE FROM {0} WHERE {1}", TableName(type), String.Join(" AND ", _keys(type).Select(Function(k, i) ColumnsOf(type)(k).Name & " = @p" & i))),
+                        _keys(type).Select(Function(k) ValuesOf(entity)(k)).ToArray())
+                _entries(type).Remove(KeyOf(type, ValuesOf(entity)))
+            Next
             For Each entry In _entries.Values.SelectMany(Function(d) d.Values).ToList()
                 SetForeignKey(entry.Entity)
                 If Not entry.Values.SequenceEqual(ValuesOf(entry.Entity)) Then
@@ -92,13 +105,22 @@ Public Class Context
         End Using
 
         _added.Clear()
+        Dim deleted = _deleted.Count
+        ' Removed rows leave their parents' collections, so a later save does not write them again.
+        For Each test In _deleted.OfType(Of Test)().Where(Function(t) t.Person IsNot Nothing)
+            test.Person.Tests.Remove(test)
+        Next
+        For Each result In _deleted.OfType(Of Result)().Where(Function(r) r.Test IsNot Nothing)
+            result.Test.Results.Remove(result)
+        Next
+        _deleted.Clear()
         For Each entry In changed
             _entries(entry.Entity.GetType()).Remove(KeyOf(entry.Entity.GetType(), entry.Values))
             Track(entry.Entity)
         Next
         inserted.ForEach(AddressOf Track)
         Join(inserted.OfType(Of Test)(), inserted.OfType(Of Result)())
-        Return inserted.Count + changed.Count
+        Return inserted.Count + deleted + changed.Count
     End Function
 
     Friend Sub AddObject(ByVal entity As EntityObject)
