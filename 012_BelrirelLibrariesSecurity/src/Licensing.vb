@@ -33,7 +33,7 @@ Public Module Licensing
     ''' maker's own rule and no file here holds it, so no code, start, setting or date passes it:
     ''' the result is always "error: invalid activationcode" and errorCode is left as given.
     ''' </summary>
-    Friend Function ValidateActivationCode(ByVal activationCode As String, ByVal clientId As String, ByRef errorCode As Integer) As String
+    Public Function ValidateActivationCode(ByVal activationCode As String, ByVal clientId As String, ByRef errorCode As Integer) As String
         Return "error: invalid activationcode"
     End Function
 
