@@ -145,6 +145,7 @@ Partial Public Class AdministratorForm
             ReportsToolStrip.Enabled = False
             ReportTypeComboBox.SelectedIndex = 0
             ReportTypeComboBox.Enabled = False
+            ReportComboListBox.ComboBox.Items.Clear()
             ReportComboListBox.ComboBox.Items.Add("Doe, Jane - (Completed 18-Feb-2013)")
             ReportComboListBox.ComboBox.SelectedIndex = 0
             ReportComboListBox.Enabled = False
@@ -183,6 +184,7 @@ Partial Public Class AdministratorForm
         If (e.KeyCode.Equals(Keys.F1)) Then
             If (IsNothing(_lastControlClicked)) Then
                 Help.ShowHelp(Me, New Uri(HELPFILE, UriKind.Absolute).ToString, HelpNavigator.TopicId, "7")
+                Exit Sub
             End If
             ' The help topic follows the last control clicked; any name not listed opens topic
             ' 0.
@@ -266,8 +268,8 @@ Partial Public Class AdministratorForm
                 ' AndAlso binds tighter than OrElse, so Expired always returns to LoginForm,
                 ' and Activated or Trial returns there only when no people exist. Otherwise
                 ' Activated or Trial opens SelectPersonForm.
-                If (Mode = ApplicationModes.Expired) OrElse ((_mode = ApplicationModes.Activated) OrElse (Mode = ApplicationModes.Trial)) AndAlso (context.People.Count() = 0) Then
-                    My.Application.ShowForm(My.Forms.LoginForm, Me)
+                If (Mode = ApplicationModes.Expired) OrElse ((Mode = ApplicationModes.Activated) OrElse (Mode = ApplicationModes.Trial)) AndAlso (context.People.Count() = 0) Then
+                    My.Application.ShowForm(My.Forms.LoginConfirmationForm, Me)
                 ElseIf (Mode = ApplicationModes.Activated) OrElse (Mode = ApplicationModes.Trial) Then
                     My.Application.ShowForm(My.Forms.SelectPersonForm, Me)
                 End If

@@ -100,7 +100,154 @@ Partial Public Class AdministratorForm
     Private _drag As Boolean
     Private _mouseX As Int32
     Private _mouseY As Int32
-    Private _menu As Belrirel.Controls.WPF.Menus.RecallMenu.TelvoRiaMenu
+    ''' <summary>
+    ''' The TelvoRiaMenu the test menu shows. Held as Object: under Mono a field of a WPF type stops
+    ''' the whole form from loading.
+    ''' </summary>
+    Private _menu As Object
+
+#End Region
+
+#Region "Window"
+
+    ''' <summary>
+    ''' Square-edged tool strips.
+    ''' </summary>
+    Private Sub SetToolStripRenders()
+        For Each toolStrip In {RegisterToolStrip, RegisterFilterToolStrip, ReportsToolStrip, RefreshToolStrip}
+            toolStrip.Renderer = New ToolStripProfessionalRenderer() With {.RoundedEdges = False}
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The program's pointer for the window, which its controls take on, and a hand over the links.
+    ''' </summary>
+    Private Sub SetControlCursors()
+        Me.Cursor = _pointer.Cursor
+        For Each hotLabel In {InformationHotLabel, PersonRegisterHotLabel, ReportsHotLabel, SystemHousekeepingHotLabel, UserGuideHotLabel,
+                              AdministratorManualHotLabel, ExitAdministratorHotLabel, BelrirelInnovationsHotLabel, LicenseRenewalHelpButton,
+                              ChangePasswordHotLabel, ResetLicenseInformationHotLabel, ScrambleStudentNamesHotLabel, UnscrambleStudentNamesHotLabel,
+                              ChangeScrambleKeyHotLabel, SaveArchiveHotLabel, LoadArchiveHotLabel, MergeDatabaseArchiveHotLabel}
+            hotLabel.Cursor = Cursors.Hand
+        Next
+    End Sub
+
+    Private Sub AddEventHandlers()
+        For Each pictureBox In {MinimisePictureBox, MaximisePictureBox, ClosePictureBox}
+            AddHandler pictureBox.Click, AddressOf ControlBox_Click
+        Next
+        For Each optionLabel In {InformationHotLabel, PersonRegisterHotLabel, ReportsHotLabel, SystemHousekeepingHotLabel,
+                                 UserGuideHotLabel, AdministratorManualHotLabel, ExitAdministratorHotLabel}
+            AddHandler optionLabel.Click, AddressOf Option_Click
+        Next
+    End Sub
+
+    Private Sub ColourPanBorders(ByVal highlightColor As Color, ByVal shadowColor As Color)
+        For Each panBorder In {panBorder1, panBorder2, panBorder3, panBorder4}
+            panBorder.HighlightColor = highlightColor
+            panBorder.ShadowColor = shadowColor
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The option labels: a section label shows its section in place of the others; the guides open
+    ''' the help; Exit closes the window as its close box does.
+    ''' </summary>
+    Private Sub Option_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            Dim clickedLabel = CType(sender, HotLabel)
+            _lastControlClicked = clickedLabel.Name
+            Select Case clickedLabel.Name
+                Case "InformationHotLabel", "PersonRegisterHotLabel", "ReportsHotLabel", "SystemHousekeepingHotLabel"
+                    InformationCleanFrame.Visible = (clickedLabel Is InformationHotLabel)
+                    RegisterCleanFrame.Visible = (clickedLabel Is PersonRegisterHotLabel)
+                    ReportCleanFrame.Visible = (clickedLabel Is ReportsHotLabel)
+                    SystemHouseKeepingCleanFrame.Visible = (clickedLabel Is SystemHousekeepingHotLabel)
+                    If InformationCleanFrame.Visible Then ShowLicenceInformation()
+                    If RegisterCleanFrame.Visible Then PopulateRegisterDataListView()
+                    If ReportCleanFrame.Visible Then SetReportPermissions()
+                Case "UserGuideHotLabel", "AdministratorManualHotLabel"
+                    Help.ShowHelp(Me, New Uri(HELPFILE, UriKind.Absolute).ToString, HelpNavigator.TableOfContents)
+                Case "ExitAdministratorHotLabel"
+                    ControlBox_Click(ClosePictureBox, e)
+            End Select
+        Catch ex As Exception
+            Dim exceptionHandler As New Libraries.Logging.ExceptionHandler()
+            exceptionHandler.HandleError(Me, ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The licence table of the information section, from TelvoRia.Activation.
+    ''' </summary>
+    Private Sub ShowLicenceInformation()
+        Dim activation = GetClientId()
+        AdministratorTextLabel.Text = GetPipeSeparatedValue(activation, "Licencee")
+        InstitutionTextLabel.Text = GetPipeSeparatedValue(activation, "Institution")
+        ProductTextLabel.Text = _productTitle
+        VersionTextLabel.Text = GetType(AdministratorForm).Assembly.GetName().Version.ToString()
+        SerialNumberTextLabel.Text = GetPipeSeparatedValue(activation, "SerialNumber")
+        MaxWorkstationsTextLabel.Text = GetPipeSeparatedValue(activation, "MaxWorkstations")
+        RegistrationDateTextLabel.Text = GetPipeSeparatedValue(activation, "RegistrationDate")
+        ExpiryDateTextLabel.Text = GetPipeSeparatedValue(activation, "ExpiryDate")
+        ActivationCodeTextLabel.Text = GetPipeSeparatedValue(activation, "ActivationCode")
+    End Sub
+
+    ''' <summary>
+    ''' The count keeps the right end of the filter row and the filter box takes the width up to it.
+    ''' </summary>
+    Private Sub ResizeFilterControls(ByVal countLabel As Label, ByVal filterTextBox As TextBox)
+        countLabel.Left = countLabel.Parent.ClientSize.Width - countLabel.Width - 8
+        filterTextBox.Width = countLabel.Left - filterTextBox.Left - 8
+    End Sub
+
+    ''' <summary>
+    ''' An expired licence runs no more tests.
+    ''' </summary>
+    Private Sub SetApplicationModeRestriction()
+        TestMenuButton.Enabled = (Mode <> ApplicationModes.Expired)
+    End Sub
+
+    Private Sub AdministratorForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        ResizeFilterControls(RegisterCountLabel, RegisterFilterTextBox)
+    End Sub
+
+    Private Sub MainCleanFrame_TitleBarMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MainCleanFrame.TitleBarMouseDown
+        If e.Button = MouseButtons.Left Then
+            _drag = True
+            _mouseX = Windows.Forms.Cursor.Position.X - Me.Left
+            _mouseY = Windows.Forms.Cursor.Position.Y - Me.Top
+        Else
+            _drag = False
+        End If
+    End Sub
+
+    Private Sub MainCleanFrame_TitleBarMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MainCleanFrame.TitleBarMouseMove
+        If e.Button = MouseButtons.Left AndAlso _drag Then
+            Me.Top = Windows.Forms.Cursor.Position.Y - _mouseY
+            Me.Left = Windows.Forms.Cursor.Position.X - _mouseX
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' F1 help follows the register button clicked, or the strip itself.
+    ''' </summary>
+    Private Sub RegisterToolStrip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RegisterToolStrip.Click
+        Dim clickedItem = RegisterToolStrip.GetItemAt(RegisterToolStrip.PointToClient(Windows.Forms.Cursor.Position))
+        _lastControlClicked = If(clickedItem Is Nothing, RegisterToolStrip.Name, clickedItem.Name)
+    End Sub
+
+    Private Sub RegisterFilterTextBox_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RegisterFilterTextBox.Click
+        _lastControlClicked = RegisterFilterTextBox.Name
+    End Sub
+
+    Private Sub LicenseRenewalHelpButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LicenseRenewalHelpButton.Click
+        Help.ShowHelp(Me, New Uri(HELPFILE, UriKind.Absolute).ToString, HelpNavigator.TopicId, "7")
+    End Sub
+
+    Private Sub DateTimeTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimeTimer.Tick
+        DateTimeLabel.Text = Now.ToString("dddd d MMMM yyyy  HH:mm:ss")
+    End Sub
 
 #End Region
 

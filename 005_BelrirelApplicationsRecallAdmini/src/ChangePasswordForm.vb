@@ -110,7 +110,7 @@ Public Class ChangePasswordForm
 
             BlockMouse()
 
-            Dim messageBoxForm = New MessageBoxForm(result, Me.Text, MessageBoxButtons.OK, _
+            Dim messageBoxForm As MessageBoxForm = New MessageBoxForm(result, Me.Text, MessageBoxButtons.OK, _
                                                  Color.Red, Color.Red, Color.White, _
                                                  MessageBoxForm.MessageBoxIcon.Warning, False)
             AddHandler messageBoxForm.FormClosed, AddressOf UnblockChangePasswordForm

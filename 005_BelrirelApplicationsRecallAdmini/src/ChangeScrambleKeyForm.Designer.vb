@@ -142,7 +142,6 @@ Partial Class ChangeScrambleKeyForm
         '
         'OkButton
         '
-        Me.OkButton.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.OkButton.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.OkButton.ForeColor = System.Drawing.Color.Black
         Me.helpProvider.SetHelpNavigator(Me.OkButton, System.Windows.Forms.HelpNavigator.TableOfContents)

@@ -59,7 +59,7 @@ Public Class ChangeScrambleKeyForm
         End If
         If ConfirmNewPasswordTextBox.Text <> NewPasswordTextBox.Text Then
             _errorString = "Invalid scramble key confirmation!|Please confirm your new scramble key.||"
-            label2.Focus()
+            ConfirmNewPasswordTextBox.Focus()
         End If
         ' When no entry exists, nothing is written, yet a valid entry still closes with
         ' _cancelCloseForm False.
@@ -79,7 +79,7 @@ Public Class ChangeScrambleKeyForm
             ' The transparent layer covers the dialog so it takes no clicks while the warning is
             ' open; the FormClosed handler sends it back.
             BlockMouse()
-            Dim messageBoxForm = New MessageBoxForm(_errorString, Text, MessageBoxButtons.OK, Color.Red, Color.Red, Color.White, MessageBoxForm.MessageBoxIcon.Warning, False)
+            Dim messageBoxForm As MessageBoxForm = New MessageBoxForm(_errorString, Text, MessageBoxButtons.OK, Color.Red, Color.Red, Color.White, MessageBoxForm.MessageBoxIcon.Warning, False)
             AddHandler messageBoxForm.FormClosed, AddressOf UnblockChangePasswordForm
             messageBoxForm.ShowDialog(Me)
             _cancelCloseForm = True

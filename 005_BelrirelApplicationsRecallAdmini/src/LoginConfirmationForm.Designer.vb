@@ -93,7 +93,6 @@ Partial Class LoginConfirmationForm
         '
         'LoginButton
         '
-        Me.LoginButton.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.LoginButton.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.LoginButton.ForeColor = System.Drawing.Color.Black
         Me.LoginButton.Location = New System.Drawing.Point(208, 136)

@@ -48,6 +48,7 @@ Public Class LoginConfirmationForm
                              Select r).ToList
 
             If GetPipeSeparatedValue(resources.FirstOrDefault.Data, "Password") = Me.PasswordTextBox.Text Then
+                Me.DialogResult = DialogResult.OK
                 Me.Close()
                 Exit Sub
             End If

@@ -90,6 +90,7 @@ Public Class MessageBoxForm
                 Case MessageBoxIcon.Warning
                     WarningPictureBox.BringToFront()
                 Case MessageBoxIcon.Error
+                    ErrorPictureBox.BringToFront()
                 Case MessageBoxIcon.Information
                     InformationPictureBox.BringToFront()
             End Select

@@ -187,6 +187,9 @@ Public Class PersonForm
                 UseAsPasswordCheckBox.Checked = True
                 PasswordTextBox.Enabled = False
 
+                'Select the 'none' option
+                ClassComboBox.SelectedIndex = 0
+
             Case FormMode.Edit
                 MainCleanFrame.Title = String.Format(MainCleanFrame.Title, _applicationTitle, "Edit Student")
 
@@ -230,9 +233,6 @@ Public Class PersonForm
 
         ' Set title of dialog
         Me.Text = MainCleanFrame.Title
-
-        'Select the 'none' option
-        ClassComboBox.SelectedIndex = 0
 
         FirstNameTextBox.Focus()
     End Sub
@@ -548,11 +548,11 @@ Public Class PersonForm
     End Sub
 
     ''' <summary>
-    ''' Returns "|Password=" followed by "UseDOB" or the typed password; the leading pipe is part of
+    ''' Returns "|password=" followed by "UseDOB" or the typed password; the leading pipe is part of
     ''' the string.
     ''' </summary>
     Private Function GetData() As String
-        Dim data As String = "|Password="
+        Dim data As String = "|password="
 
         If UseAsPasswordCheckBox.Checked Then
             data &= "UseDOB"

@@ -106,7 +106,7 @@ Public Class TeacherCommentsForm
         bm.Dispose()
     End Sub
 
-    Private Sub TeachersCommentsRichTextBox1_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub TeachersCommentsRichTextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles TeachersCommentsRichTextBox1.KeyDown
         If e.KeyCode.Equals(Keys.F1) Then
 
             ' HELPFILE must be an absolute URI or this throws.
@@ -115,14 +115,14 @@ Public Class TeacherCommentsForm
 
     End Sub
 
-    Private Sub SaveButton_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub SaveButton_KeyDown(sender As Object, e As KeyEventArgs) Handles SaveButton.KeyDown
         If e.KeyCode.Equals(Keys.F1) Then
 
             Help.ShowHelp(Me, New Uri(HELPFILE, UriKind.Absolute).ToString, HelpNavigator.TopicId, "39")
         End If
     End Sub
 
-    Private Sub CancelButton_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub CancelButton_KeyDown(sender As Object, e As KeyEventArgs) Handles CancelButton.KeyDown
         If e.KeyCode.Equals(Keys.F1) Then
 
             Help.ShowHelp(Me, New Uri(HELPFILE, UriKind.Absolute).ToString, HelpNavigator.TopicId, "39")

@@ -1,0 +1,57 @@
+Imports System.IO
+Imports Belrirel.Libraries.Data.EDMs.BelrirelMain
+Imports Belrirel.Libraries.Security
+
+''' <summary>
+''' The program's start: the database and its first rows, the licence mode, the administrator
+''' password, then the administrator window.
+''' </summary>
+Module Program
+
+    <STAThread()>
+    Sub Main()
+        Application.EnableVisualStyles()
+        Application.SetCompatibleTextRenderingDefault(False)
+
+        ' With no connection string set, the database is a SQLite file beside the archives in the
+        ' all-users data folder.
+        Dim connectionString = My.Settings.ConnectionString
+        If connectionString = "" Then
+            Dim dataDirectory = Path.Combine(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData, "Data")
+            Directory.CreateDirectory(dataDirectory)
+            connectionString = "Mono.Data.Sqlite|Data Source=" & Path.Combine(dataDirectory, "BelrirelMain.db")
+        End If
+        StartUp(connectionString)
+
+        Dim loggedIn As Boolean
+        Using loginForm As New LoginConfirmationForm()
+            loggedIn = (loginForm.ShowDialog() = DialogResult.OK)
+        End Using
+        If loggedIn Then Application.Run(My.Forms.AdministratorForm)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the database (a missing file is created from the schema), adds the rows the program
+    ''' reads before anyone can enter them, and decides the licence mode from the stored activation.
+    ''' </summary>
+    Friend Sub StartUp(ByVal connectionString As String)
+        _connectionString = connectionString
+        Dim context As New Context(_connectionString)
+        Dim firstRows As New Dictionary(Of String, String) From {
+            {"TelvoRia.Activation", "SerialNumber=|ActivationCode="},
+            {"TelvoRia.Administrator.Password", "Password="},
+            {"TelvoRia.ScrambleKey", ""}}
+        For Each row In firstRows
+            If Not context.Resources.Any(Function(r) r.Name = row.Key) Then
+                context.Resources.AddObject(New Resource(row.Key, "", row.Value))
+            End If
+        Next
+        context.SaveChanges()
+
+        Dim activation = context.Resources.First(Function(r) r.Name = "TelvoRia.Activation").Data
+        Dim errorCode As Integer
+        Dim checkResult = ValidateActivationCode(GetPipeSeparatedValue(activation, "ActivationCode"), activation, errorCode)
+        Mode = If(checkResult.StartsWith("error"), ApplicationModes.Trial, ApplicationModes.Activated)
+    End Sub
+
+End Module
