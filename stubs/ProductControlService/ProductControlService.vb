@@ -10,8 +10,6 @@ Public Interface IProductControl
 
 End Interface
 
-' Calls run on the service's own threads, not on the thread (a form's) that opened the host.
-<ServiceBehavior(UseSynchronizationContext:=False)>
 Public Class ProductControl
     Implements IProductControl
 

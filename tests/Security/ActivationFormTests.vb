@@ -109,29 +109,27 @@ Public Class ActivationFormTests
 
     <Fact>
     Public Sub TheStandInServiceRefusesAnOnlineActivation()
-        Dim host = ProductControlService.Program.Start(_address)
-        Try
-            Dim result = Run("",
-                Sub(form)
-                    Fill(form)
-                    Click(form, "OnlineActivateButtonLabel")
-                    Dim instruction = Find(Of Label)(form, "InstructionLabel")
-                    ' The reply is in by now, but reaches the form only through its own thread.
-                    Threading.Thread.Sleep(3000)
-                    Assert.Equal(Drawing.Color.Transparent, instruction.BackColor)
-                    Dim waited = Stopwatch.StartNew()
-                    Do While instruction.BackColor <> Drawing.Color.Red AndAlso waited.Elapsed.TotalSeconds < 30
-                        Application.DoEvents()
-                        Threading.Thread.Sleep(20)
-                    Loop
-                    Assert.Equal("This serial number does not exist. Please contact Belrirel Research.", instruction.Text)
-                    Assert.Equal(Drawing.Color.Red, Find(Of Panel)(form, "SerialNumberPanel").BackColor)
-                    Assert.True(Find(Of Panel)(form, "OnlineActivationPanel").Enabled)
-                End Sub)
-            Assert.Null(result)
-        Finally
-            host.Close()
-        End Try
+        ' The stand-in stays open until the test run ends: Mono's ServiceHost.Close leaves a finished
+        ' TransactionScope behind, and every database connection opened after it fails.
+        ProductControlService.Program.Start(_address)
+        Dim result = Run("",
+            Sub(form)
+                Fill(form)
+                Click(form, "OnlineActivateButtonLabel")
+                Dim instruction = Find(Of Label)(form, "InstructionLabel")
+                ' The reply is in by now, but reaches the form only through its own thread.
+                Threading.Thread.Sleep(3000)
+                Assert.Equal(Drawing.Color.Transparent, instruction.BackColor)
+                Dim waited = Stopwatch.StartNew()
+                Do While instruction.BackColor <> Drawing.Color.Red AndAlso waited.Elapsed.TotalSeconds < 30
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                Loop
+                Assert.Equal("This serial number does not exist. Please contact Belrirel Research.", instruction.Text)
+                Assert.Equal(Drawing.Color.Red, Find(Of Panel)(form, "SerialNumberPanel").BackColor)
+                Assert.True(Find(Of Panel)(form, "OnlineActivationPanel").Enabled)
+            End Sub)
+        Assert.Null(result)
     End Sub
 
 End Class
