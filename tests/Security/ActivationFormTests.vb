@@ -109,9 +109,12 @@ Public Class ActivationFormTests
 
     <Fact>
     Public Sub TheStandInServiceRefusesAnOnlineActivation()
-        ' The stand-in stays open until the test run ends: Mono's ServiceHost.Close leaves a finished
-        ' TransactionScope behind, and every database connection opened after it fails.
-        ProductControlService.Program.Start(_address)
+        ' Mono's ServiceHost leaves a TransactionScope on the thread that opens or closes it, and the
+        ' database connections that the thread opens later join it. So the stand-in opens on a
+        ' thread of its own and stays open until the test run ends.
+        Dim starter As New Threading.Thread(Sub() ProductControlService.Program.Start(_address))
+        starter.Start()
+        starter.Join()
         Dim result = Run("",
             Sub(form)
                 Fill(form)
