@@ -1,6 +1,4 @@
-Imports System.Drawing
 Imports System.Runtime.InteropServices
-Imports System.Windows.Forms
 Imports Belrirel.Controls.WinForms
 Imports Xunit
 

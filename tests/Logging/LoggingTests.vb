@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
-Imports System.Windows.Forms
 Imports Belrirel.Libraries.Logging
 Imports Xunit
 
