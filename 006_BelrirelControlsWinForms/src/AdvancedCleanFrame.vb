@@ -143,9 +143,7 @@ Public Class CleanFrame
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
-        System.Windows.Forms.ControlPaint.DrawBorder(e.Graphics, Me.ClientRectangle, _
-            Me._highlightColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, Me._highlightColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, _
-            Me._shadowColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, Me._shadowColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid)
+        WinFormsPanel.DrawBorder(e.Graphics, Me.ClientRectangle, Me._highlightColor, Me._shadowColor)
     End Sub
 
     Private Sub BelrirelFrame_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -35,9 +35,16 @@ Public Class WinFormsPanel
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
-        System.Windows.Forms.ControlPaint.DrawBorder(e.Graphics, Me.ClientRectangle, _
-            Me._highlightColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, Me._highlightColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, _
-            Me._shadowColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, Me._shadowColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid)
+        DrawBorder(e.Graphics, Me.ClientRectangle, Me._highlightColor, Me._shadowColor)
+    End Sub
+
+    ''' <summary>
+    ''' The 2 px border that this panel and CleanFrame draw.
+    ''' </summary>
+    Friend Shared Sub DrawBorder(ByVal graphics As Graphics, ByVal bounds As Rectangle, ByVal highlightColor As Color, ByVal shadowColor As Color)
+        System.Windows.Forms.ControlPaint.DrawBorder(graphics, bounds, _
+            highlightColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, highlightColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, _
+            shadowColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid, shadowColor, 2, System.Windows.Forms.ButtonBorderStyle.Solid)
     End Sub
 
 End Class
