@@ -3,8 +3,8 @@ Imports Belrirel.Libraries.Data.EDMs.BelrirelMain
 Imports Belrirel.Libraries.Security
 
 ''' <summary>
-''' The program's start: the database and its first rows, the licence mode, the administrator
-''' password, then the administrator window.
+''' The program's start: the database and its first rows, the licence mode (with the offer of
+''' activation in Trial), the administrator password, then the administrator window.
 ''' </summary>
 Module Program
 
@@ -22,6 +22,7 @@ Module Program
             connectionString = "Mono.Data.Sqlite|Data Source=" & Path.Combine(dataDirectory, "BelrirelMain.db")
         End If
         StartUp(connectionString)
+        If Mode = ApplicationModes.Trial Then OfferActivation()
 
         Dim loggedIn As Boolean
         Using loginForm As New LoginConfirmationForm()
@@ -52,6 +53,21 @@ Module Program
         Dim errorCode As Integer
         Dim checkResult = ValidateActivationCode(GetPipeSeparatedValue(activation, "ActivationCode"), activation, errorCode)
         Mode = If(checkResult.StartsWith("error"), ApplicationModes.Trial, ApplicationModes.Activated)
+    End Sub
+
+    ''' <summary>
+    ''' Offers 012's activation form. A new activation is stored and the mode decided again from
+    ''' it; Skip and Cancel go on in the mode there is.
+    ''' </summary>
+    Friend Sub OfferActivation()
+        Dim context As New Context(_connectionString)
+        Dim activation = context.Resources.First(Function(r) r.Name = "TelvoRia.Activation")
+        Dim result = ShowActivationForm(_productTitle, activation.Data, activation.Data)
+        If result IsNot Nothing AndAlso Not result.StartsWith("error") AndAlso result <> "skipped" Then
+            activation.Data = result
+            context.SaveChanges()
+            StartUp(_connectionString)
+        End If
     End Sub
 
 End Module

@@ -24,6 +24,23 @@ Public Class TransparentLayer
     End Property
 
     ''' <summary>
+    ''' The picture of what lies behind is taken when the layer paints, so the layer repaints
+    ''' whenever a sibling does.
+    ''' </summary>
+    Protected Overrides Sub OnParentChanged(ByVal e As EventArgs)
+        MyBase.OnParentChanged(e)
+        If Me.Parent Is Nothing Then Exit Sub
+        For Each sibling As System.Windows.Forms.Control In Me.Parent.Controls
+            If sibling IsNot Me Then AddHandler sibling.Invalidated, AddressOf SiblingInvalidated
+        Next
+        AddHandler Me.Parent.ControlAdded, Sub(sender, added) If added.Control IsNot Me Then AddHandler added.Control.Invalidated, AddressOf SiblingInvalidated
+    End Sub
+
+    Private Sub SiblingInvalidated(ByVal sender As Object, ByVal e As System.Windows.Forms.InvalidateEventArgs)
+        Me.Invalidate()
+    End Sub
+
+    ''' <summary>
     ''' Paints the parent's background, then the siblings that lie behind the layer, bottom one
     ''' first, so the layer looks see-through.
     ''' </summary>

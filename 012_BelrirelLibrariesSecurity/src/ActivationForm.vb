@@ -217,7 +217,9 @@ Friend Class ActivationForm
             OfflineInstructionLabel.Text = String.Format("Please enter your Activation Code. This can be obtained by contacting Belrirel Research and quoting the information shown above.", vbNewLine)
             OfflineInstructionLabel.BackColor = Color.Red
             ActivationCodePanel.BackColor = Color.Red
+            RemoveTextBoxEnteredHandlers()
             ActivationCodeTextBox.Focus()
+            AddTextBoxEnteredHandlers()
 
         Else
 

@@ -120,4 +120,21 @@ Public Class ControlTests
         Assert.Equal({"layer", "button"}, clicks)
     End Sub
 
+    <Fact>
+    Public Sub TransparentLayerShowsTheControlBehindItAsItIsNow()
+        Dim label As New Label With {.Location = New Point(20, 20), .Size = New Size(120, 40), .BackColor = Color.White}
+        _form.Controls.Add(New TransparentLayer With {.Dock = DockStyle.Fill, .Opacity = 0})
+        _form.Controls.Add(label)
+        ShowForm()
+
+        label.BackColor = Color.Red
+        Pump()
+        Using screen As New Bitmap(1, 1)
+            Using graphics = Drawing.Graphics.FromImage(screen)
+                graphics.CopyFromScreen(label.PointToScreen(New Point(60, 20)), Point.Empty, screen.Size)
+            End Using
+            Assert.Equal(Color.Red.ToArgb(), screen.GetPixel(0, 0).ToArgb())
+        End Using
+    End Sub
+
 End Class

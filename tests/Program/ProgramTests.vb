@@ -82,6 +82,22 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub TheOfferOfActivationCanBeSkippedAndTheProgramStaysInTrial()
+        Dim offered = False
+        RunSteps(AddressOf Program.OfferActivation,
+                 Function(message)
+                     Dim form = Application.OpenForms("ActivationForm")
+                     If form Is Nothing Then Return False
+                     offered = True
+                     form.BeginInvoke(New Action(Sub() Click(form.Controls.Find("OnlineSkipButtonLabel", True).Single())))
+                     Return True
+                 End Function)
+        Assert.True(offered)
+        Assert.Equal(ApplicationModes.Trial, Mode)
+        Assert.Equal("SerialNumber=|ActivationCode=", New Context(_database).Resources.First(Function(r) r.Name = "TelvoRia.Activation").Data)
+    End Sub
+
+    <Fact>
     Public Sub ModalLoginWarnsOnAWrongPasswordAndAcceptsTheRightOne()
         Dim warning As String = Nothing
         Dim result As DialogResult

@@ -98,6 +98,10 @@ Public Class ActivationFormTests
                 Assert.False(Find(Of Panel)(form, "OnlineActivationPanel").Enabled)
                 Assert.EndsWith("SN-1" & vbNewLine & "CLIENT-1", Find(Of Label)(form, "ActivationDetailsLabel").Text)
 
+                Click(form, "OfflineActivateButtonLabel")
+                Assert.StartsWith("Please enter your Activation Code.", Find(Of Label)(form, "OfflineInstructionLabel").Text)
+                Assert.Equal(Drawing.Color.Red, Find(Of Label)(form, "OfflineInstructionLabel").BackColor)
+
                 Find(Of TextBox)(form, "ActivationCodeTextBox").Text = "ABCD-EFGH-IJKL"
                 Click(form, "OfflineActivateButtonLabel")
                 Assert.Equal("This activation code is invalid. Please contact Belrirel Research.", Find(Of Label)(form, "OfflineInstructionLabel").Text)
