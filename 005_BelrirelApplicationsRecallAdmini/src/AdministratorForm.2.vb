@@ -265,7 +265,7 @@ Partial Public Class AdministratorForm
                 Me.Cursor = Cursors.WaitCursor
 
                 Dim context = New BelrirelMain.Context(_connectionString)
-                ' AndAlso binds tighter than OrElse, so Expired always returns to LoginForm,
+                ' AndAlso binds tighter than OrElse, so Expired always returns to LoginConfirmationForm,
                 ' and Activated or Trial returns there only when no people exist. Otherwise
                 ' Activated or Trial opens SelectPersonForm.
                 If (Mode = ApplicationModes.Expired) OrElse ((Mode = ApplicationModes.Activated) OrElse (Mode = ApplicationModes.Trial)) AndAlso (context.People.Count() = 0) Then

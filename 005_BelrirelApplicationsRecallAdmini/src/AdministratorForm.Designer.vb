@@ -432,7 +432,6 @@ Partial Class AdministratorForm
         Me.panBorder1.Controls.Add(Me.DemoExpiredPanel)
         Me.panBorder1.Controls.Add(Me.InformationPanel)
         Me.panBorder1.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
-        Me.panBorder1.BackColor = System.Drawing.Color.White
         Me.panBorder1.HighlightColor = System.Drawing.Color.Black
         Me.panBorder1.Location = New System.Drawing.Point(8, 44)
         Me.panBorder1.Name = "panBorder1"
@@ -966,7 +965,6 @@ Partial Class AdministratorForm
         '
         Me.panBorder2.Controls.Add(Me.RegisterPanel)
         Me.panBorder2.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
-        Me.panBorder2.BackColor = System.Drawing.Color.White
         Me.panBorder2.HighlightColor = System.Drawing.Color.Black
         Me.panBorder2.Location = New System.Drawing.Point(8, 112)
         Me.panBorder2.Name = "panBorder2"
@@ -1213,7 +1211,6 @@ Partial Class AdministratorForm
         '
         Me.panBorder3.Controls.Add(Me.ReportPanel)
         Me.panBorder3.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
-        Me.panBorder3.BackColor = System.Drawing.Color.White
         Me.panBorder3.HighlightColor = System.Drawing.Color.Black
         Me.panBorder3.Location = New System.Drawing.Point(8, 120)
         Me.panBorder3.Name = "panBorder3"
@@ -1442,7 +1439,6 @@ Partial Class AdministratorForm
         '
         Me.StatusLabel.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left
         Me.StatusLabel.BackColor = System.Drawing.Color.Transparent
-        Me.StatusLabel.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.StatusLabel.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.StatusLabel.ForeColor = System.Drawing.Color.Black
         Me.StatusLabel.Location = New System.Drawing.Point(8, 700)
@@ -1464,7 +1460,6 @@ Partial Class AdministratorForm
         '
         Me.DateTimeLabel.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right
         Me.DateTimeLabel.BackColor = System.Drawing.Color.Transparent
-        Me.DateTimeLabel.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DateTimeLabel.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DateTimeLabel.ForeColor = System.Drawing.Color.Black
         Me.DateTimeLabel.Location = New System.Drawing.Point(684, 700)
@@ -1499,7 +1494,6 @@ Partial Class AdministratorForm
         'DateTimeAutoWidthLabel
         '
         Me.DateTimeAutoWidthLabel.AutoSize = True
-        Me.DateTimeAutoWidthLabel.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DateTimeAutoWidthLabel.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DateTimeAutoWidthLabel.ForeColor = System.Drawing.Color.Black
         Me.DateTimeAutoWidthLabel.Location = New System.Drawing.Point(684, 700)
@@ -1573,7 +1567,6 @@ Partial Class AdministratorForm
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MinimumSize = New System.Drawing.Size(800, 600)
         Me.Name = "AdministratorForm"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "{0} - Administrator"
         Me.miniToolStrip.ResumeLayout(False)
         Me.miniToolStrip.PerformLayout()

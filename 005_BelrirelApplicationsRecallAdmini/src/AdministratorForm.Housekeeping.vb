@@ -142,19 +142,23 @@ Partial Public Class AdministratorForm
     End Sub
 
     ''' <summary>
-    ''' Copies the current database file to the archive file, showing the progress.
+    ''' Copies the current database file to the archive file, showing the progress. The file in use
+    ''' (a loaded archive) already holds the current data, so saving onto it copies nothing.
     ''' </summary>
     Private Sub SaveArchive(ByVal archiveFileName As String)
         Dim name = IO.Path.GetFileName(archiveFileName)
-        Using source = IO.File.OpenRead(GetDatabaseFileName(_connectionString)), target = IO.File.Create(archiveFileName)
-            Dim buffer(65535) As Byte
-            Dim count = source.Read(buffer, 0, buffer.Length)
-            While count > 0
-                ShowProgress(String.Format("Saving archive {0}...", name), CInt(source.Position \ 1024), CInt(source.Length \ 1024) + 1)
-                target.Write(buffer, 0, count)
-                count = source.Read(buffer, 0, buffer.Length)
-            End While
-        End Using
+        Dim databaseFileName = GetDatabaseFileName(_connectionString)
+        If IO.Path.GetFullPath(archiveFileName) <> IO.Path.GetFullPath(databaseFileName) Then
+            Using source = IO.File.OpenRead(databaseFileName), target = IO.File.Create(archiveFileName)
+                Dim buffer(65535) As Byte
+                Dim count = source.Read(buffer, 0, buffer.Length)
+                While count > 0
+                    ShowProgress(String.Format("Saving archive {0}...", name), CInt(source.Position \ 1024), CInt(source.Length \ 1024) + 1)
+                    target.Write(buffer, 0, count)
+                    count = source.Read(buffer, 0, buffer.Length)
+                End While
+            End Using
+        End If
         ShowProgress(String.Format("Archive {0} saved.", name), 1, 1)
     End Sub
 

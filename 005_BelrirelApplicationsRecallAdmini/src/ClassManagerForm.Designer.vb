@@ -46,6 +46,7 @@ Partial Class ClassManagerForm
         Me.MainCleanFrame.Controls.Add(Me.RenameButton)
         Me.MainCleanFrame.Controls.Add(Me.RemoveButton)
         Me.MainCleanFrame.Controls.Add(Me.CloseButton)
+        Me.MainCleanFrame.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MainCleanFrame.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.MainCleanFrame.ForeColor = System.Drawing.Color.White
         Me.MainCleanFrame.HighlightColor = System.Drawing.Color.Black
@@ -85,6 +86,7 @@ Partial Class ClassManagerForm
         'ClassListBox
         '
         Me.ClassListBox.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ClassListBox.ForeColor = System.Drawing.Color.Black
         Me.ClassListBox.IntegralHeight = False
         Me.ClassListBox.Location = New System.Drawing.Point(16, 116)
         Me.ClassListBox.Name = "ClassListBox"

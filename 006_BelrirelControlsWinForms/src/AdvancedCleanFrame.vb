@@ -10,6 +10,7 @@ Public Class CleanFrame
 
         'This call is required by the designer.
         InitializeComponent()
+        Me.SetStyle(System.Windows.Forms.ControlStyles.ResizeRedraw, True)
 
     End Sub
 

@@ -106,7 +106,11 @@ Public Class DataListView
         Return (From p As PropertyDescriptor In _properties Select Convert.ToString(p.GetValue(modelObject))).ToArray()
     End Function
 
+    ''' <summary>
+    ''' Rebuilding drops the selection, which a ListView reports as a selection change.
+    ''' </summary>
     Private Sub BuildList()
+        Dim hadSelection = SelectedItems.Count > 0
         BeginUpdate()
         Items.Clear()
         For Each modelObject In _objects
@@ -115,6 +119,7 @@ Public Class DataListView
             End If
         Next
         EndUpdate()
+        If hadSelection Then OnSelectedIndexChanged(EventArgs.Empty)
     End Sub
 
 End Class

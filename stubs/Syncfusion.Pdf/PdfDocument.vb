@@ -47,11 +47,6 @@ Public Class PdfDocument
         Return _saved
     End Function
 
-    Public Sub Close(Optional ByVal completely As Boolean = False)
-        _pages.EndDrawing()
-        _document.Close()
-    End Sub
-
 End Class
 
 Public Class PdfPageSettings

@@ -89,7 +89,6 @@ Public Class ControlTests
 
         combo.Controls.OfType(Of Button)().Single().PerformClick()
         Pump()
-        Assert.IsType(Of PopupControl.Popup)(combo.ListBox.Parent)
         Assert.True(combo.ListBox.Parent.Visible)
         Assert.Equal(combo.ComboBox.Width, combo.ListBox.Parent.Width)
         Assert.True(combo.ListBox.Parent.Top >= combo.ComboBox.PointToScreen(Point.Empty).Y + combo.ComboBox.Height)

@@ -215,6 +215,8 @@ Public Class HousekeepingTests
         Assert.Equal(archive, Field("_loadedArchiveFileName"))
         Assert.Equal("Archive 2024.db loaded: 2 students.", _form.StatusLabel.Text)
         Assert.True(_form.UnscrambleStudentNamesHotLabel.Enabled)
+        Invoke("SaveArchive", archive)
+        Assert.Equal(2, New Context(_connectionString).People.Count())
 
         ' Another database with its own key, unscrambled, that has Ann already but not her test.
         StartUp("other.db")

@@ -140,9 +140,16 @@ Public Class RegisterTests
         Assert.Equal("Lee-Hall", edited.LastName)
         Assert.Equal("3A", edited.Class)
 
+        SelectStudent("Lee-Hall")
         _form.RegisterFilterTextBox.Text = "ray"
         Assert.Equal(1, _form.RegisterDataListView.Items.Count)
         Assert.Equal("1 Students", _form.RegisterCountLabel.Text)
+        Dim warning As String = Nothing
+        Click(_form.DeletePersonButton, Sub(f)
+                                            warning = CType(f, MessageBoxForm).MessageLabel.Text
+                                            CType(f, MessageBoxForm).OkButton.PerformClick()
+                                        End Sub)
+        Assert.StartsWith("No student selected!", warning)
         _form.RegisterShowFilterButton.PerformClick()
         Assert.False(_form.RegisterFilterTextBox.Visible)
         Assert.Equal(2, _form.RegisterDataListView.Items.Count)

@@ -63,7 +63,6 @@ Public Class ReportTests
     Private Function SavedPages(document As Syncfusion.Pdf.PdfDocument) As List(Of List(Of String))
         Dim file = Path.Combine(_folder, "report.pdf")
         document.Save(file)
-        document.Close(True)
         Return PdfReader.Open(file, PdfDocumentOpenMode.Import).Pages.Cast(Of PdfSharp.Pdf.PdfPage).
             Select(Function(page) Texts(ContentReader.ReadContent(page)).ToList()).ToList()
     End Function

@@ -6,10 +6,6 @@ Namespace Parsing
 
     Public Class PdfLoadedDocument
 
-        Public Sub New(ByVal fileName As String)
-            Me.New(New MemoryStream(File.ReadAllBytes(fileName)))
-        End Sub
-
         Public Sub New(ByVal stream As Stream)
             Pages = New PdfLoadedPageCollection(PdfReader.Open(stream, PdfDocumentOpenMode.Import))
         End Sub
