@@ -38,10 +38,15 @@ Module Program
     Friend Sub StartUp(ByVal connectionString As String)
         _connectionString = connectionString
         Dim context As New Context(_connectionString)
+        ' The three tests' items, one scored item each in the form their sessions read: the words in
+        ' order, the grid width and the pattern's squares, the spots in each gallery.
         Dim firstRows As New Dictionary(Of String, String) From {
             {"TelvoRia.Activation", "SerialNumber=|ActivationCode="},
             {"TelvoRia.Administrator.Password", "Password="},
-            {"TelvoRia.ScrambleKey", ""}}
+            {"TelvoRia.ScrambleKey", ""},
+            {"TelvoRia.WordRecall", "T,cat,dog"},
+            {"TelvoRia.PatternRecall", "T,2,0,3"},
+            {"TelvoRia.CountingRecall", "T,3,5"}}
         For Each row In firstRows
             If Not context.Resources.Any(Function(r) r.Name = row.Key) Then
                 context.Resources.AddObject(New Resource(row.Key, "", row.Value))

@@ -69,7 +69,7 @@ Public Class ProgramTests
     <Fact>
     Public Sub StartSeedsTheFirstRowsOnceAndRunsInTrialWhateverCodeIsStored()
         Dim context As New Context(_database)
-        Assert.Equal({"TelvoRia.Activation", "TelvoRia.Administrator.Password", "TelvoRia.ScrambleKey"},
+        Assert.Equal({"TelvoRia.Activation", "TelvoRia.Administrator.Password", "TelvoRia.CountingRecall", "TelvoRia.PatternRecall", "TelvoRia.ScrambleKey", "TelvoRia.WordRecall"},
                      (From r In context.Resources Select r.Name Order By Name).ToArray())
         Assert.Equal(ApplicationModes.Trial, Mode)
 
@@ -77,7 +77,7 @@ Public Class ProgramTests
         context.SaveChanges()
         Mode = ApplicationModes.Activated
         Program.StartUp(_database)
-        Assert.Equal(3, New Context(_database).Resources.Count())
+        Assert.Equal(6, New Context(_database).Resources.Count())
         Assert.Equal(ApplicationModes.Trial, Mode)
     End Sub
 

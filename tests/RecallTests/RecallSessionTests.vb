@@ -1,11 +1,49 @@
+Imports System.IO
+Imports Belrirel.Applications.RecallAdministrator
 Imports Belrirel.Controls.WPF.Tests.CountingRecall
 Imports Belrirel.Controls.WPF.Tests.PatternRecall
 Imports Belrirel.Controls.WPF.Tests.WordRecall
+Imports Belrirel.Libraries.Data.EDMs.BelrirelMain
 Imports Xunit
 
 ' The scoring behind the three recall tests that the test menu starts, run on made-up answers; the
 ' result data is read the way the reports read it.
 Public Class RecallSessionTests
+
+    ' The items that the start seeds, split as the test menu splits a Resources row's Data, run
+    ' each test to its end with every answer right.
+    <Fact>
+    Public Sub TheStartsItemsRunEachTestToItsEndAndScore()
+        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(folder)
+        Try
+            Program.StartUp("Mono.Data.Sqlite|Data Source=" & Path.Combine(folder, "main.db"))
+            Dim context As New Context(_connectionString)
+            Dim items = Function(name As String) context.Resources.First(Function(r) r.Name = name).Data.Split("|").ToList()
+
+            Dim words As New WordRecallSession(items("TelvoRia.WordRecall"))
+            Do Until words.Finished
+                For Each word In words.Current.Words.ToList() : words.Choose(word, 1000) : Next
+            Loop
+            Dim patterns As New PatternRecallSession(items("TelvoRia.PatternRecall"))
+            Do Until patterns.Finished
+                Dim pattern = patterns.Current
+                For Each tile In Enumerable.Range(0, 25).Where(Function(t) pattern(t) = 1).ToList() : patterns.Choose(tile, 1000) : Next
+            Loop
+            Dim counting As New CountingRecallSession(items("TelvoRia.CountingRecall"))
+            Do Until counting.Finished
+                Dim item = counting.Current
+                For gallery = 0 To item.Level - 1 : counting.Count(item(gallery), 1000) : Next
+                For gallery = 0 To item.Level - 1 : counting.Recall(item(gallery), 2000) : Next
+            Loop
+
+            Assert.Equal("WORDS_SCORE=1|WORDS_LEVEL=2|WORDS_AVERAGE_TIMINGS=1000", words.ResultData())
+            Assert.Equal("PATTERNS_SCORE=1|PATTERNS_LEVEL=2|PATTERNS_AVERAGE_TIMINGS=1000", patterns.ResultData())
+            Assert.Equal("COUNTING_SCORE=1|COUNTING_LEVEL=2|COUNTING_PART_1_AVERAGE_TIMINGS=1000|COUNTING_PART_2_AVERAGE_TIMINGS=2000|COUNTING_PERCENT_CORRECT=100", counting.ResultData())
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
 
     <Fact>
     Public Sub CountingSkipsPracticeStopsOnHalfABlockWrongAndGivesTheReportKeys()
