@@ -37,6 +37,7 @@ Public Class DataListView
     Private _objects As IList = New ArrayList()
     Private _modelFilter As IModelFilter
     Private _useFiltering As Boolean
+    Private _buildingList As Boolean
 
     ''' <summary>
     ''' Setting it builds a column for each browsable property of the items (a hidden DataTable column
@@ -107,19 +108,29 @@ Public Class DataListView
     End Function
 
     ''' <summary>
-    ''' Rebuilding drops the selection, which a ListView reports as a selection change.
+    ''' Rebuilding keeps the selected rows that are still shown selected, and reports a selection change
+    ''' when it drops any.
     ''' </summary>
     Private Sub BuildList()
-        Dim hadSelection = SelectedItems.Count > 0
+        Dim selected = (From item As ListViewItem In SelectedItems Select item.Tag).ToList()
+        _buildingList = True
         BeginUpdate()
         Items.Clear()
         For Each modelObject In _objects
             If Not _useFiltering OrElse _modelFilter Is Nothing OrElse _modelFilter.Filter(modelObject) Then
-                Items.Add(New ListViewItem(GetCellTexts(modelObject)) With {.Tag = modelObject})
+                Items.Add(New ListViewItem(GetCellTexts(modelObject)) With {.Tag = modelObject, .Selected = selected.Contains(modelObject)})
             End If
         Next
         EndUpdate()
-        If hadSelection Then OnSelectedIndexChanged(EventArgs.Empty)
+        _buildingList = False
+        If SelectedItems.Count <> selected.Count Then OnSelectedIndexChanged(EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' The ListView's own reports while the rows are rebuilt are held back.
+    ''' </summary>
+    Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+        If Not _buildingList Then MyBase.OnSelectedIndexChanged(e)
     End Sub
 
 End Class

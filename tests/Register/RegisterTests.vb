@@ -150,19 +150,22 @@ Public Class RegisterTests
                                             CType(f, MessageBoxForm).OkButton.PerformClick()
                                         End Sub)
         Assert.StartsWith("No student selected!", warning)
-        _form.RegisterShowFilterButton.PerformClick()
-        Assert.False(_form.RegisterFilterTextBox.Visible)
-        Assert.Equal(2, _form.RegisterDataListView.Items.Count)
 
         Dim context As New Context(_connectionString)
         context.People.Single(Function(p) p.FirstName = "Bob").Tests.Single().Results.Add(New Result("CountingRecall", "", Date.Now))
         context.SaveChanges()
         SelectStudent("Ray")
+        _form.RegisterChildDataListView.Items(0).Selected = True
+        _form.RegisterFilterTextBox.Text = "Ray"
+        Assert.Single(_form.RegisterDataListView.SelectedItems)
+        Assert.Single(_form.RegisterChildDataListView.SelectedItems)
         Click(_form.DeletePersonButton, Sub(f) CType(f, MessageBoxForm).YesButton.PerformClick())
         context = New Context(_connectionString)
         Assert.Equal("Ann", context.People.Single().FirstName)
         Assert.Single(context.Tests)
         Assert.Empty(context.Results)
+        _form.RegisterShowFilterButton.PerformClick()
+        Assert.False(_form.RegisterFilterTextBox.Visible)
         Assert.Equal(1, _form.RegisterDataListView.Items.Count)
     End Sub
 
