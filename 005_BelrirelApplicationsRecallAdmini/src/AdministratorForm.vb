@@ -159,6 +159,13 @@ Partial Public Class AdministratorForm
             _lastControlClicked = clickedLabel.Name
             Select Case clickedLabel.Name
                 Case "InformationHotLabel", "PersonRegisterHotLabel", "ReportsHotLabel", "SystemHousekeepingHotLabel"
+                    ' A hidden section is not laid out when the window is resized, so each takes the
+                    ' place of the one that was shown.
+                    Dim sections = {InformationCleanFrame, RegisterCleanFrame, ReportCleanFrame, SystemHouseKeepingCleanFrame}
+                    Dim shownBounds = sections.Where(Function(section) section.Visible).Select(Function(section) section.Bounds).DefaultIfEmpty(InformationCleanFrame.Bounds).First()
+                    For Each section In sections
+                        section.Bounds = shownBounds
+                    Next
                     InformationCleanFrame.Visible = (clickedLabel Is InformationHotLabel)
                     RegisterCleanFrame.Visible = (clickedLabel Is PersonRegisterHotLabel)
                     ReportCleanFrame.Visible = (clickedLabel Is ReportsHotLabel)
@@ -208,7 +215,7 @@ Partial Public Class AdministratorForm
         TestMenuButton.Enabled = (Mode <> ApplicationModes.Expired)
     End Sub
 
-    Private Sub AdministratorForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub AdministratorForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize, RegisterCleanFrame.Resize
         ResizeFilterControls(RegisterCountLabel, RegisterFilterTextBox)
     End Sub
 

@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Reflection
+Imports Belrirel.Applications
 Imports Belrirel.Applications.RecallAdministrator
 Imports Belrirel.Libraries.Data.EDMs.BelrirelMain
 Imports Xunit
@@ -115,7 +116,9 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub AdministratorWindowOpensInTrialSwitchesSectionsAndFitsTheFilterRow()
+    Public Sub AdministratorWindowOpensInTrialAtItsKeptSizeSwitchesSectionsInsideItAndFitsTheFilterRow()
+        RecallAdministrator.My.MySettings.Default.Width = 900
+        RecallAdministrator.My.MySettings.Default.Height = 650
         Using form As New AdministratorForm()
             form.Show()
             Application.DoEvents()
@@ -125,16 +128,19 @@ Public Class ProgramTests
 
             Dim sections = {form.InformationCleanFrame, form.RegisterCleanFrame, form.ReportCleanFrame, form.SystemHouseKeepingCleanFrame}
             Dim options = {form.InformationHotLabel, form.PersonRegisterHotLabel, form.ReportsHotLabel, form.SystemHousekeepingHotLabel}
-            For Each index In {1, 2, 3, 0}
-                Click(options(index))
-                Assert.Equal({index}, Enumerable.Range(0, 4).Where(Function(i) sections(i).Visible))
+            For Each width In {900, 800}
+                form.Width = width
+                Application.DoEvents()
+                For Each index In {1, 2, 3, 0, 1}
+                    Click(options(index))
+                    Assert.Equal({index}, Enumerable.Range(0, 4).Where(Function(i) sections(i).Visible))
+                    Assert.Equal(New Rectangle(232, 44, width - 240, 650 - 80), sections(index).Bounds)
+                Next
+                Assert.Equal(form.RegisterCleanFrame.ClientSize.Width - 8, form.RegisterCountLabel.Right)
+                Assert.Equal(form.RegisterCountLabel.Left - 8, form.RegisterFilterTextBox.Right)
             Next
-
-            form.Width -= 100
-            Application.DoEvents()
-            Assert.Equal(form.RegisterCountLabel.Parent.ClientSize.Width - 8, form.RegisterCountLabel.Right)
-            Assert.Equal(form.RegisterCountLabel.Left - 8, form.RegisterFilterTextBox.Right)
         End Using
+        RecallAdministrator.My.MySettings.Default.Reload()
     End Sub
 
     <Fact>
