@@ -23,6 +23,7 @@ Public Class ProgramTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        RecallAdministrator.My.MySettings.Default.Reload()
         Directory.Delete(_folder, True)
     End Sub
 
@@ -140,7 +141,6 @@ Public Class ProgramTests
                 Assert.Equal(form.RegisterCountLabel.Left - 8, form.RegisterFilterTextBox.Right)
             Next
         End Using
-        RecallAdministrator.My.MySettings.Default.Reload()
     End Sub
 
     <Fact>
