@@ -52,6 +52,7 @@ Partial Class SelectPersonForm
         'PeopleListBox
         '
         Me.PeopleListBox.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PeopleListBox.ForeColor = System.Drawing.Color.Black
         Me.PeopleListBox.FormattingEnabled = True
         Me.PeopleListBox.ItemHeight = 20
         Me.PeopleListBox.Location = New System.Drawing.Point(16, 48)
