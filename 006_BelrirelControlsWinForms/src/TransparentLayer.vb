@@ -49,13 +49,26 @@ Public Class TransparentLayer
         If Me.Parent Is Nothing Then Exit Sub
         For i As Integer = Me.Parent.Controls.Count - 1 To Me.Parent.Controls.GetChildIndex(Me) + 1 Step -1
             Dim behind As System.Windows.Forms.Control = Me.Parent.Controls(i)
-            If behind.Visible AndAlso behind.Width > 0 AndAlso behind.Height > 0 AndAlso behind.Bounds.IntersectsWith(Me.Bounds) Then
-                Using image As New Bitmap(behind.Width, behind.Height)
-                    behind.DrawToBitmap(image, New Rectangle(Point.Empty, behind.Size))
-                    e.Graphics.DrawImage(image, behind.Left - Me.Left, behind.Top - Me.Top)
-                End Using
-            End If
+            If behind.Bounds.IntersectsWith(Me.Bounds) Then DrawBehind(behind, e.Graphics)
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Paints a visible control where it lies under the layer, then the controls it holds, bottom
+    ''' one first, within its client area (Mono's DrawToBitmap paints the control alone).
+    ''' </summary>
+    Private Sub DrawBehind(ByVal behind As System.Windows.Forms.Control, ByVal graphics As Graphics)
+        If Not behind.Visible OrElse behind.Width = 0 OrElse behind.Height = 0 Then Exit Sub
+        Using image As New Bitmap(behind.Width, behind.Height)
+            behind.DrawToBitmap(image, New Rectangle(Point.Empty, behind.Size))
+            graphics.DrawImage(image, Me.PointToClient(behind.Parent.PointToScreen(behind.Location)))
+        End Using
+        Dim state = graphics.Save()
+        graphics.IntersectClip(Me.RectangleToClient(behind.RectangleToScreen(behind.ClientRectangle)))
+        For i As Integer = behind.Controls.Count - 1 To 0 Step -1
+            DrawBehind(behind.Controls(i), graphics)
+        Next
+        graphics.Restore(state)
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)

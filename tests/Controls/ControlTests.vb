@@ -120,19 +120,21 @@ Public Class ControlTests
     End Sub
 
     <Fact>
-    Public Sub TransparentLayerShowsTheControlBehindItAsItIsNow()
-        Dim label As New Label With {.Location = New Point(20, 20), .Size = New Size(120, 40), .BackColor = Color.White}
+    Public Sub TransparentLayerShowsTheControlBehindItAsItIsNowWithTheControlsItHolds()
+        Dim panel As New Panel With {.Location = New Point(10, 10), .Size = New Size(200, 100), .BackColor = Color.White}
+        panel.Controls.Add(New Label With {.Location = New Point(20, 20), .Size = New Size(120, 40), .BackColor = Color.Red})
         _form.Controls.Add(New TransparentLayer With {.Dock = DockStyle.Fill, .Opacity = 0})
-        _form.Controls.Add(label)
+        _form.Controls.Add(panel)
         ShowForm()
 
-        label.BackColor = Color.Red
+        panel.BackColor = Color.Blue
         Pump()
-        Using screen As New Bitmap(1, 1)
+        Using screen As New Bitmap(panel.Width, panel.Height)
             Using graphics = Drawing.Graphics.FromImage(screen)
-                graphics.CopyFromScreen(label.PointToScreen(New Point(60, 20)), Point.Empty, screen.Size)
+                graphics.CopyFromScreen(panel.PointToScreen(Point.Empty), Point.Empty, screen.Size)
             End Using
-            Assert.Equal(Color.Red.ToArgb(), screen.GetPixel(0, 0).ToArgb())
+            Assert.Equal(Color.Blue.ToArgb(), screen.GetPixel(5, 5).ToArgb())
+            Assert.Equal(Color.Red.ToArgb(), screen.GetPixel(80, 40).ToArgb())
         End Using
     End Sub
 
