@@ -32,9 +32,11 @@ Partial Public Class AdministratorForm
 
     ''' <summary>
     ''' Lists the tests of the student, newest first, and makes the newest the current test. With no
-    ''' student the list is empty and its panel collapses.
+    ''' student the list is empty and its panel collapses. The panel is shown before the list is filled:
+    ''' Mono leaves the header blank on a list filled while hidden and shown again in the same click.
     ''' </summary>
     Private Sub PopulateRegisterChildDataListView(ByVal personId As Integer)
+        RegisterSplitContainer.Panel2Collapsed = (personId = 0)
         Dim context = New Context(_connectionString)
         Dim tests As New DataTable()
 
@@ -52,7 +54,6 @@ Partial Public Class AdministratorForm
 
         RegisterChildDataListView.DataSource = tests
         RegisterChildCountLabel.Text = String.Format("{0} Tests", RegisterChildDataListView.GetItemCount())
-        RegisterSplitContainer.Panel2Collapsed = (personId = 0)
 
         _testId = If(personTests.Any(), personTests.First().Id, 0)
     End Sub

@@ -140,7 +140,18 @@ Public Class RegisterTests
         Assert.Equal("Lee-Hall", edited.LastName)
         Assert.Equal("3A", edited.Class)
 
+        SelectStudent("Ray")
         SelectStudent("Lee-Hall")
+        For i = 1 To 30
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Next
+        Using header As New Bitmap(1, 1)
+            Using graphics = Drawing.Graphics.FromImage(header)
+                graphics.CopyFromScreen(_form.RegisterChildDataListView.PointToScreen(New Point(3, 3)), Point.Empty, header.Size)
+            End Using
+            Assert.NotEqual(_form.RegisterChildDataListView.BackColor.ToArgb(), header.GetPixel(0, 0).ToArgb())
+        End Using
         _form.RegisterFilterTextBox.Text = "ray"
         Assert.Equal(1, _form.RegisterDataListView.Items.Count)
         Assert.Equal("1 Students", _form.RegisterCountLabel.Text)
