@@ -48,7 +48,7 @@ Public Class ControlTests
         Pump()
     End Sub
 
-    Private Shared Sub Pump()
+    Friend Shared Sub Pump()
         For i = 1 To 30
             Application.DoEvents()
             Threading.Thread.Sleep(10)

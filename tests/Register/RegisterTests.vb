@@ -142,10 +142,7 @@ Public Class RegisterTests
 
         SelectStudent("Ray")
         SelectStudent("Lee-Hall")
-        For i = 1 To 30
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Next
+        ControlTests.Pump()
         Using header As New Bitmap(1, 1)
             Using graphics = Drawing.Graphics.FromImage(header)
                 graphics.CopyFromScreen(_form.RegisterChildDataListView.PointToScreen(New Point(3, 3)), Point.Empty, header.Size)
