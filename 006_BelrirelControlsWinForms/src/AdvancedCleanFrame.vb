@@ -30,7 +30,7 @@ Public Class CleanFrame
         End Get
         Set(ByVal Value As Boolean)
             Me._locked = Value
-            Me.Enabled = Me._locked
+            Me.Enabled = Not Me._locked
         End Set
     End Property
 

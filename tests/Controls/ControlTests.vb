@@ -61,7 +61,7 @@ Public Class ControlTests
     End Sub
 
     <Fact>
-    Public Sub CleanFrameCaptionRaisesTitleBarEventsOnceAndTitleTakesItsFormat()
+    Public Sub CleanFrameCaptionRaisesTitleBarEventsOnceUntilLockedAndTitleTakesItsFormat()
         Dim frame As New CleanFrame With {.Dock = DockStyle.Fill, .TitleFont = New Font("Microsoft Sans Serif", 12.0!), .Title = "{0} - {1}"}
         _form.Controls.Add(frame)
         Dim downs As New List(Of MouseButtons), moves As New List(Of MouseButtons)
@@ -75,6 +75,11 @@ Public Class ControlTests
         PressOn(frame.Controls.Find("lblText", True).Single(), dragBy:=5)
         Assert.Equal(MouseButtons.Left, Assert.Single(downs))
         Assert.Contains(MouseButtons.Left, moves)
+
+        ' A locked frame can't be moved: its caption takes no more presses.
+        frame.Locked = True
+        PressOn(frame.Controls.Find("lblText", True).Single())
+        Assert.Single(downs)
     End Sub
 
     <Fact>
