@@ -20,7 +20,8 @@ Public Module [Global]
         Dim model As String = "metadata=res://*/Belrirel.Libraries.Data.EDMs.BelrirelMain.BelrirelMain.csdl|         res://*/Belrirel.Libraries.Data.EDMs.BelrirelMain.BelrirelMain?type.ssdl|         res://*/Belrirel.Libraries.Data.EDMs.BelrirelMain.BelrirelMain.msl;provider=?provider;provider connection string=""?connection_string"""
 
         Dim temp As String = connectionStringConfig
-        Dim sdata As String() = temp.Split(CChar("|"))
+        ' Only the first "|" separates the provider; the connection string may hold more.
+        Dim sdata As String() = temp.Split(New Char() {CChar("|")}, 2)
 
         Dim provider As String = sdata(0)
         Dim conn As String = sdata(1)
@@ -55,7 +56,8 @@ Public Module [Global]
 
         Dim temp As String = connectionStringConfig
 
-        Dim sdata As String() = temp.Split(CChar("|"))
+        ' Only the first "|" separates the provider; the connection string may hold more.
+        Dim sdata As String() = temp.Split(New Char() {CChar("|")}, 2)
 
         Dim provider, type, conn As String
 
@@ -82,11 +84,12 @@ Public Module [Global]
 
     Friend Function GetDataElement(ByVal data As String, ByVal elementName As String) As String
 
-        If (data.Contains(elementName & "=")) Then
+        ' Names match whole and in any case, as GenerateDataElement stores them lowercased; the
+        ' value is all that follows the first "=".
+        Dim sElem = If(data, "").Split(CChar("|")).ToList().Find(Function(s) s.ToLower().StartsWith(elementName.ToLower() & "="))
+        If (Not IsNothing(sElem)) Then
 
-            Dim sData = data.Split(CChar("|"))
-            Dim sElem = sData.ToList().Find(Function(s) s.Contains(elementName & "="))
-            Dim sVal = sElem.Split(CChar("="))
+            Dim sVal = sElem.Split(New Char() {CChar("=")}, 2)
             Return sVal(1)
 
         End If
@@ -101,14 +104,16 @@ Public Module [Global]
             data += "|"
         End If
 
-        If (data.Contains(elementName & "=")) Then
+        Dim sData = data.Split(CChar("|"))
+        Dim index = Array.FindIndex(sData, Function(s) s.ToLower().StartsWith(elementName.ToLower() & "="))
+        If (index >= 0) Then
 
-            Dim sData = data.Split(CChar("|"))
-            Dim sElem = sData.ToList().Find(Function(s) s.ToLower().Contains(elementName.ToLower() & "="))
-            Return data.Replace(sElem, elementName.ToLower() & "=" & value)
+            ' The element is replaced where it stands, and the separator added above is left off.
+            sData(index) = elementName.ToLower() & "=" & value
+            Return String.Join("|", sData, 0, sData.Length - 1)
 
         Else
-            Return String.Format(data & "{0}={1}", elementName.ToLower(), value)
+            Return data & elementName.ToLower() & "=" & value
         End If
 
     End Function
@@ -482,7 +487,7 @@ Public Sub New(ByVal name As String, ByVal data As String, ByVal [date] As Globa
 End Sub
 
 Public Sub New()
-    Me.New("", "", DateTime.Now, DateTime.Now, "")
+    Me.New("", "", DateTime.Now, Nothing, "")
 End Sub
 
 #End Region

@@ -1,3 +1,4 @@
+Imports Belrirel.Libraries.Data.EDMs.BelrirelMain
 Imports Xunit
 
 Public Class PipeSeparatedValueTests
@@ -19,6 +20,23 @@ Public Class PipeSeparatedValueTests
         Assert.Equal("CountingRecall=|PatternRecall=Excluded|WordRecall=", SetPipeSeparatedValue(data, "PatternRecall", "Excluded"))
         Assert.Equal("CountingRecall=|PatternRecall=x|WordRecall=|CommentBox1=Good", SetPipeSeparatedValue(data, "CommentBox1", "Good"))
         Assert.Equal("Password=secret", SetPipeSeparatedValue("", "Password", "secret"))
+    End Sub
+
+    <Fact>
+    Public Sub EntityDataElementsMatchWholeNamesInAnyCaseAndKeepTheStoredText()
+        Dim person As New Person()
+        Assert.Equal("", person.GetDataElement("password"))
+        person.Data = "note={x}"
+        person.SetDataElement("Password", "UseDOB")
+        person.SetDataElement("Password", "a=b")
+        Assert.Equal("note={x}|password=a=b", person.Data)
+        Assert.Equal("a=b", person.GetDataElement("Password"))
+    End Sub
+
+    <Fact>
+    Public Sub EntityConnectionStringKeepsThePipesOfTheStoreConnectionString()
+        Assert.EndsWith(";provider=System.Data.SqlServerCe.4.0;provider connection string=""Data Source=|DataDirectory|\Main.sdf""",
+                        ConstructConnectionString("System.Data.SqlServerCe.4.0|Data Source=|DataDirectory|\Main.sdf"))
     End Sub
 
 End Class
