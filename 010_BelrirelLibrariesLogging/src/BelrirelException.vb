@@ -165,11 +165,11 @@ Public Class BelrirelException
         ' Relies on BaseDirectory ending in a path separator, so "Logs\" becomes a subfolder
         ' beside the application.
         Dim fileDirectory As String = AppDomain.CurrentDomain.BaseDirectory & "Logs\"
-        ' Errors logged in the same minute get the same filename, and the later one replaces the
-        ' earlier file.
+        ' The time goes down to the millisecond, so each error logged gets a file of its own.
         Dim filename As String = "Exception " & Date.Now.Year.ToString & "-" & _
             Date.Now.Month.ToString & "-" & Date.Now.Day.ToString & " " & _
-            Date.Now.Hour.ToString("00") & Date.Now.Minute.ToString("00") & ".xml"
+            Date.Now.Hour.ToString("00") & Date.Now.Minute.ToString("00") & Date.Now.Second.ToString("00") & "." & _
+            Date.Now.Millisecond.ToString("000") & ".xml"
         Dim streamWriter As StreamWriter
         Dim xmlSerializer As XmlSerializer
 

@@ -69,24 +69,24 @@ Public Class ExceptionReportForm
             targetSite = String.Empty
         End If
 
-        exceptionDetailsWebBrowser.DocumentText = "<h1 style='color=red;font-family=Arial'>MESSAGE</h1><p style='color=blue;font-family=Arial'>" & _
-                                                   exceptionMessage & _
-                                                   "</p><h1 style='color=red;font-family=Arial'>INNER EXCEPTION</h1><p style='color=blue;font-family=Arial'>" & _
-                                                   innerException & _
-                                                   "</p><h1 style='color=red;font-family=Arial'>STACK TRACE</h1><p style='color=blue;font-family=Arial'>" & _
-                                                   stackTrace & _
-                                                   "</p><h1 style='color=red;font-family=Arial'>TARGET SITE (ORIGINATING METHOD)</h1><p style='color=blue;font-family=Arial'>" & _
-                                                   targetSite & _
+        exceptionDetailsWebBrowser.DocumentText = "<h1 style='color:red;font-family:Arial'>MESSAGE</h1><p style='color:blue;font-family:Arial'>" & _
+                                                   System.Net.WebUtility.HtmlEncode(exceptionMessage) & _
+                                                   "</p><h1 style='color:red;font-family:Arial'>INNER EXCEPTION</h1><p style='color:blue;font-family:Arial'>" & _
+                                                   System.Net.WebUtility.HtmlEncode(innerException) & _
+                                                   "</p><h1 style='color:red;font-family:Arial'>STACK TRACE</h1><p style='color:blue;font-family:Arial'>" & _
+                                                   System.Net.WebUtility.HtmlEncode(stackTrace) & _
+                                                   "</p><h1 style='color:red;font-family:Arial'>TARGET SITE (ORIGINATING METHOD)</h1><p style='color:blue;font-family:Arial'>" & _
+                                                   System.Net.WebUtility.HtmlEncode(targetSite) & _
                                                    "</p>"
 
         ' The summary leaves out the stack trace and target site and shows troubleshooting text
         ' derived from the message instead.
-        exceptionSummaryWebControl.DocumentText = "<h1 style='color=red;font-family=Arial'>MESSAGE</h1><p style='color=blue;font-family=Arial'>" & _
-                                            exceptionMessage & _
-                                            "</p><h1 style='color=red;font-family=Arial'>INNER EXCEPTION</h1><p style='color=blue;font-family=Arial'>" & _
-                                            innerException & _
-                                            "</p><h1 style='color=red;font-family=Arial'>TROUBLESHOOTING</h1><p style='color=blue;font-family=Arial'>" & _
-                                            GetTroubleshootMessage(Me._genericException.Message) & _
+        exceptionSummaryWebControl.DocumentText = "<h1 style='color:red;font-family:Arial'>MESSAGE</h1><p style='color:blue;font-family:Arial'>" & _
+                                            System.Net.WebUtility.HtmlEncode(exceptionMessage) & _
+                                            "</p><h1 style='color:red;font-family:Arial'>INNER EXCEPTION</h1><p style='color:blue;font-family:Arial'>" & _
+                                            System.Net.WebUtility.HtmlEncode(innerException) & _
+                                            "</p><h1 style='color:red;font-family:Arial'>TROUBLESHOOTING</h1><p style='color:blue;font-family:Arial'>" & _
+                                            System.Net.WebUtility.HtmlEncode(GetTroubleshootMessage(Me._genericException.Message)) & _
                                             "</p>"
 
         ' The form has no border or control box, so closeButton is the only visible way to close

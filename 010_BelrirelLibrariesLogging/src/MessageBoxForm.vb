@@ -316,6 +316,7 @@ Public Class MessageBoxForm
 
             ' The hidden AutoSize label is used as a ruler. Each line is assigned to it in turn,
             ' and the widest rendered width is kept.
+            messageLineWidth = 0
             For Each line As String In messageLines
 
                 LongestMessageLineLabel.Text = line
@@ -365,6 +366,10 @@ Public Class MessageBoxForm
             ' The buttons are anchored Bottom|Right, so they follow this resize and keep their
             ' distance from the right and bottom edges.
             Me.Height = MessageLabel.Top + MessageLabel.Height
+
+            f.Dispose()
+            g.Dispose()
+            lblTitle.Dispose()
 
         End Set
 

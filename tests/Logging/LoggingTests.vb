@@ -74,18 +74,21 @@ Public Class LoggingTests
     End Function
 
     <Fact>
-    Public Sub HandleErrorShowsTheReportAndWritesALogHoldingTheMessage()
+    Public Sub HandleErrorShowsTheReportAndWritesALogOfItsOwnHoldingTheMessage()
         If InProgramFolder() Then Return
         Dim before = NewFiles({})
         WhileShown("ExceptionReportForm", Sub() Call New ExceptionHandler().HandleError(New InvalidOperationException("Disk quota reached")), Sub(form) Return)
+        WhileShown("ExceptionReportForm", Sub() Call New ExceptionHandler().HandleError(New InvalidOperationException("Disk full")), Sub(form) Return)
 
-        Dim log = Assert.Single(NewFiles(before))
+        Dim logs = NewFiles(before).OrderBy(Function(f) f).ToArray()
         Try
-            ' Hour and minute keep their leading zeros, so different times give different names.
-            Assert.Matches("Exception \d{4}-\d{1,2}-\d{1,2} \d{4}\.xml$", log)
-            Assert.Contains("<Message>Disk quota reached</Message>", File.ReadAllText(log))
+            ' Each error keeps a log of its own, named to the millisecond with leading zeros.
+            Assert.Equal(2, logs.Length)
+            Assert.All(logs, Sub(log) Assert.Matches("Exception \d{4}-\d{1,2}-\d{1,2} \d{6}\.\d{3}\.xml$", log))
+            Assert.Contains("<Message>Disk quota reached</Message>", File.ReadAllText(logs(0)))
+            Assert.Contains("<Message>Disk full</Message>", File.ReadAllText(logs(1)))
         Finally
-            File.Delete(log)
+            Array.ForEach(logs, AddressOf File.Delete)
         End Try
     End Sub
 
