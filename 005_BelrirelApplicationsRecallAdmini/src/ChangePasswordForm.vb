@@ -47,7 +47,7 @@ Public Class ChangePasswordForm
                     Select resource).SingleOrDefault()
 
         'Validation for current password
-        If CurrentPasswordTextBox.Text = GetPipeSeparatedValue(administratorPassword.Data, "Password") Then
+        If PasswordMatches(GetPipeSeparatedValue(administratorPassword.Data, "Password"), CurrentPasswordTextBox.Text) Then
 
             'Validation for new password
             If NewPasswordTextBox.Text = ConfirmNewPasswordTextBox.Text Then
@@ -64,7 +64,7 @@ Public Class ChangePasswordForm
                            Where resource.Name = "TelvoRia.Administrator.Password" _
                         Select resource).SingleOrDefault()
 
-                    administratorPassword.Data = String.Format("Password={0}", NewPasswordTextBox.Text)
+                    administratorPassword.Data = String.Format("Password={0}", HashPassword(NewPasswordTextBox.Text))
 
                     _database.SaveChanges()
 
@@ -97,7 +97,7 @@ Public Class ChangePasswordForm
                 result = "Missing current password!|Please enter your current password.||"
                 CurrentPasswordTextBox.Focus()
 
-            ElseIf CurrentPasswordTextBox.Text <> GetPipeSeparatedValue(administratorPassword.Data, "Password") Then
+            ElseIf Not PasswordMatches(GetPipeSeparatedValue(administratorPassword.Data, "Password"), CurrentPasswordTextBox.Text) Then
 
                 result = "The current password is wrong!|Please try again.||"
                 CurrentPasswordTextBox.Focus()

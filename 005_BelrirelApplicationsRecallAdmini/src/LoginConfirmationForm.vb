@@ -47,7 +47,7 @@ Public Class LoginConfirmationForm
                              Where r.Name = "TelvoRia.Administrator.Password"
                              Select r).ToList
 
-            If GetPipeSeparatedValue(resources.FirstOrDefault.Data, "Password") = Me.PasswordTextBox.Text Then
+            If PasswordMatches(GetPipeSeparatedValue(resources.FirstOrDefault.Data, "Password"), Me.PasswordTextBox.Text) Then
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
                 Exit Sub
@@ -67,6 +67,7 @@ Public Class LoginConfirmationForm
                 .Message = "Invalid Password!|Please re-enter your administrator password.||"
             End With
             warningForm.ShowDialog(Me)
+            warningForm.Dispose()
 
         Catch ex As Exception
             Dim exceptionHandler As New ExceptionHandler

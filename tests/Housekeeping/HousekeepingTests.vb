@@ -115,7 +115,8 @@ Public Class HousekeepingTests
         Click(_form.ChangePasswordHotLabel)
         ThrowFailure()
         Assert.StartsWith("Invalid password confirmation!", warning)
-        Assert.Equal("Password=apple7", Data("TelvoRia.Administrator.Password"))
+        ' Only a salted hash of the password is stored.
+        Assert.Matches("^Password=[0-9A-F]{32}:[0-9A-F]{64}$", Data("TelvoRia.Administrator.Password"))
 
         Using login As New LoginConfirmationForm()
             OnOpen("LoginConfirmationForm",
