@@ -8,6 +8,11 @@ Public Class TeacherCommentsForm
     ''' loaded here.
     ''' </summary>
     Private _dataContext As New Context(_connectionString)
+    ''' <summary>
+    ''' The text as it stood after the last change within the limit; Nothing until the stored
+    ''' comment is loaded.
+    ''' </summary>
+    Private _acceptedComments As String
 
     Sub New(ByVal testId As Integer)
 
@@ -22,6 +27,7 @@ Public Class TeacherCommentsForm
         Dim currentTest As Test = _dataContext.Tests.Single(Function(t) t.Id = _testId)
 
         TeachersCommentsRichTextBox1.Text = GetPipeSeparatedValue(currentTest.Data, "CommentBox1")
+        _acceptedComments = TeachersCommentsRichTextBox1.Text
 
     End Sub
     Private Sub CancelButton_Click(sender As Object, e As EventArgs) Handles CancelButton.Click
@@ -62,12 +68,17 @@ Public Class TeacherCommentsForm
             ' The limit is measured area, not characters: text measuring 600 by 200 gives 120000
             ' and is kept.
             size = width * height
-            If size >= 150000 Then
-                ' Assigning Text raises TextChanged again, so trimming repeats one character at a
-                ' time until the area drops below the limit.
-                TeachersCommentsRichTextBox1.Text = TeachersCommentsRichTextBox1.Text.Substring(0, TeachersCommentsRichTextBox1.Text.Length - 1)
+            If size >= 150000 AndAlso _acceptedComments IsNot Nothing Then
+                ' The change that went past the limit is taken back whole, typed or pasted, and
+                ' the caret stays where it was.
+                Dim caret = TeachersCommentsRichTextBox1.SelectionStart - (TeachersCommentsRichTextBox1.TextLength - _acceptedComments.Length)
+                RemoveHandler TeachersCommentsRichTextBox1.TextChanged, AddressOf TeachersCommentsRichTextBox_TextChanged
+                TeachersCommentsRichTextBox1.Text = _acceptedComments
+                AddHandler TeachersCommentsRichTextBox1.TextChanged, AddressOf TeachersCommentsRichTextBox_TextChanged
+                TeachersCommentsRichTextBox1.SelectionStart = Math.Max(caret, 0)
                 MessageBox.Show("You have entered the maximum amount of text.", "Text Limit Reached", MessageBoxButtons.OK, MessageBoxIcon.Information)
-
+            Else
+                _acceptedComments = TeachersCommentsRichTextBox1.Text
             End If
         Catch ex As Exception
             Dim exceptionHandler = New Belrirel.Libraries.Logging.ExceptionHandler
@@ -104,6 +115,7 @@ Public Class TeacherCommentsForm
         ' Clean up.
         gr.Dispose()
         bm.Dispose()
+        ThisFont.Dispose()
     End Sub
 
     Private Sub TeachersCommentsRichTextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles TeachersCommentsRichTextBox1.KeyDown

@@ -194,10 +194,26 @@ Public Class RegisterTests
     Public Sub ACommentIsSavedOnTheSelectedTest()
         Click(_form.AddPersonButton, Enter("Ann", "Lee", "3A"))
         SelectStudent("Lee")
-        Click(_form.AddTeacherCommentButton, Sub(f)
-                                                 CType(f, TeacherCommentsForm).TeachersCommentsRichTextBox1.Text = "Worked well."
-                                                 CType(f, TeacherCommentsForm).SaveButton.PerformClick()
-                                             End Sub)
+        Dim kept As String = Nothing
+        Dim notices As New HashSet(Of Form)
+        Using closer As New Timer With {.Interval = 50}
+            AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Text = "Text Limit Reached").ToList().ForEach(Sub(f)
+                                                                                                                                         notices.Add(f)
+                                                                                                                                         f.Close()
+                                                                                                                                     End Sub)
+            closer.Start()
+            Click(_form.AddTeacherCommentButton, Sub(f)
+                                                     Dim box = CType(f, TeacherCommentsForm).TeachersCommentsRichTextBox1
+                                                     box.Text = "Worked well."
+                                                     ' A paste past the limit is taken back whole, with one notice.
+                                                     box.SelectionStart = box.TextLength
+                                                     box.SelectedText = String.Concat(Enumerable.Repeat(vbLf & "Recalled each word in order, then lost the thread.", 25))
+                                                     kept = box.Text
+                                                     CType(f, TeacherCommentsForm).SaveButton.PerformClick()
+                                                 End Sub)
+        End Using
+        Assert.Single(notices)
+        Assert.Equal("Worked well.", kept)
         Assert.Equal("Worked well.", GetPipeSeparatedValue(New Context(_connectionString).Tests.Single().Data, "CommentBox1"))
         Assert.EndsWith(",Worked well.", Rows(_form.RegisterChildDataListView).Single())
     End Sub
