@@ -61,9 +61,12 @@ Public Class ChangeScrambleKeyForm
             _errorString = "Invalid scramble key confirmation!|Please confirm your new scramble key.||"
             ConfirmNewPasswordTextBox.Focus()
         End If
-        ' When no entry exists, nothing is written, yet a valid entry still closes with
-        ' _cancelCloseForm False.
-        If Not IsNothing(_scrambleKeyEntry) Then
+        ' Only a valid key is taken; the entry is added when none exists.
+        If _errorString = "" Then
+            If IsNothing(_scrambleKeyEntry) Then
+                _scrambleKeyEntry = New BelrirelMain.Resource("TelvoRia.ScrambleKey", "")
+                _database.Resources.AddObject(_scrambleKeyEntry)
+            End If
             ' The stored value and ScrambleKey both carry a leading "$" before the typed key.
             _scrambleKeyEntry.Data = "$" & NewPasswordTextBox.Text
             _scrambleKey = _scrambleKeyEntry.Data

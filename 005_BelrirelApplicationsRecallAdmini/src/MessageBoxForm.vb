@@ -139,9 +139,10 @@ Public Class MessageBoxForm
             ' Saved.|", which splits into three parts, the last one empty.
             messageLines = value.Split("|"c)
             ' Determine the width of each line in the new message, and save the largest value.
+            messageLineWidth = 0
             For Each v As String In messageLines
                 ' The measuring label is AutoSize, so its Width follows its text. This loop keeps
-                ' the widest line, and the field is not reset first.
+                ' the widest line.
                 LongestMessageLineLabel.Text = v
                 If LongestMessageLineLabel.Width > messageLineWidth Then
                     messageLineWidth = LongestMessageLineLabel.Width
@@ -182,6 +183,10 @@ Public Class MessageBoxForm
             ' wider.
             Width = Width - 48
             Height = MessageLabel.Top + MessageLabel.Height
+
+            f.Dispose()
+            g.Dispose()
+            l.Dispose()
 
         End Set
     End Property

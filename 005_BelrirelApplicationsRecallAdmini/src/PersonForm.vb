@@ -797,7 +797,7 @@ Public Class PersonForm
 
         ' Exception for leap year
         If dob.Month = 2 And dob.Day = 29 Then
-            dob = CDate(String.Format("01/03/{0}", dob.Year))
+            dob = New Date(dob.Year, 3, 1)
         End If
 
         'Calculate age in years and months from the difference between the dates,
