@@ -171,6 +171,10 @@ Public Class WpfScriptedAnimation
     ''' </summary>
     Public Sub [Stop]()
         Storyboard.Stop(DirectCast(_parent, FrameworkElement))
+        'stop all timers
+        For Each timer As DispatcherTimer In _timers
+            timer.Stop()
+        Next
     End Sub
 
     ''' <summary>
