@@ -578,11 +578,18 @@ Public Class WpfScriptedAnimation
             Else
                 image.Height = CDbl(height)
             End If
+            ' An image of the same name left by an earlier script, e.g. the same script set again
+            ' after Clear or Quit, is replaced: its name is unregistered and it is taken away.
+            Dim earlierImage As Image = TryCast(DirectCast(Me.Container, Canvas).FindName(name), Image)
+            If earlierImage IsNot Nothing Then
+                DirectCast(Me.Container, Canvas).UnregisterName(name)
+                TryCast(earlierImage.Parent, Panel)?.Children.Remove(earlierImage)
+            End If
             'add to root canvas
             DirectCast(Me.Container, Canvas).Children.Add(image)
             ' Registering the name lets later items find the image through FindName. RegisterName
-            ' throws on a name already registered, and the Catch then returns Nothing with the
-            ' image already added.
+            ' still throws on a name that another kind of element holds, with the image already
+            ' added.
             DirectCast(Me.Container, Canvas).RegisterName(image.Name, image)
             'set source
             Me.SetImageSource(image, source)
@@ -613,6 +620,12 @@ Public Class WpfScriptedAnimation
                 image.Height = image.ActualHeight
             Else
                 image.Height = CDbl(height)
+            End If
+            ' As above, an earlier image of the same name is replaced.
+            Dim earlierImage As Image = TryCast(parentCanvas.FindName(name), Image)
+            If earlierImage IsNot Nothing Then
+                parentCanvas.UnregisterName(name)
+                TryCast(earlierImage.Parent, Panel)?.Children.Remove(earlierImage)
             End If
             'add to canvas
             parentCanvas.Children.Add(image)
