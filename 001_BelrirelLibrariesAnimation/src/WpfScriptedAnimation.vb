@@ -555,8 +555,7 @@ Public Class WpfScriptedAnimation
     End Function
 
     Private Function CreateImageOnCanvas(name As String, source As String, x As Integer, y As Integer, Optional width As Integer = -1, Optional height As Integer = -1, Optional opacity As Integer = 100) As Image
-        ' Any failure, including a container that is not a Canvas, returns Nothing instead of
-        ' throwing.
+        ' Any failure, including a container that is not a Canvas, is thrown on to the caller.
         Try
             'create image
             Dim image As New Image()
@@ -596,6 +595,7 @@ Public Class WpfScriptedAnimation
             'return image
             Return image
         Catch ex As Exception
+            Throw ex
         End Try
     End Function
 
@@ -637,6 +637,7 @@ Public Class WpfScriptedAnimation
             'return image
             Return image
         Catch ex As Exception
+            Throw ex
         End Try
     End Function
 
