@@ -695,6 +695,7 @@ Public Class WpfScriptedAnimation
             'return animation
             CreateDoubleAnimationUsingKeyFrames = doubleAnimation
         Catch ex As Exception
+            Throw ex
         End Try
     End Function
 
