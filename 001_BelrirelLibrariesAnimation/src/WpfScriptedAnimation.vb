@@ -772,12 +772,14 @@ Public Class WpfScriptedAnimation
                     'send notify event
                     RaiseEvent TimedEventCompleted(DirectCast(sender, DispatcherTimer).Tag.ToString())
             End Select
+        Catch ex As Exception
+        Finally
             'stop this animation from executing again
             DirectCast(sender, DispatcherTimer).Stop()
-            ' Each timer fires once: it stops itself and leaves the list, so a later Begin or
-            ' RemoveMediaElements only touches timers that have not fired yet.
+            ' Each timer fires once, even when its command fails: it stops itself and leaves the
+            ' list, so a later Begin or RemoveMediaElements only touches timers that have not
+            ' fired yet.
             _timers.Remove(DirectCast(sender, DispatcherTimer))
-        Catch ex As Exception
         End Try
     End Sub
 
