@@ -141,7 +141,8 @@ Public Class WpfScriptedAnimation
         ' StoryboardCompleted follows the completion of the timeline added last, not of whichever
         ' timeline ends last.
         If _storyboard.Children.Any Then
-            'last timeline will signal the end of the storyboard
+            'last timeline will signal the end of the storyboard, once however often Begin is called
+            RemoveHandler _storyboard.Children.Last.Completed, AddressOf RaiseStoryboardCompleted
             AddHandler _storyboard.Children.Last.Completed, AddressOf RaiseStoryboardCompleted
         End If
         'begin all timers
