@@ -564,7 +564,7 @@ Public Class WpfScriptedAnimation
             image.Name = name
             image.SetValue(Canvas.LeftProperty, CDbl(x))
             image.SetValue(Canvas.TopProperty, CDbl(y))
-            image.Opacity = CDbl(opacity)
+            image.Opacity = CDbl(opacity) / 100.0
             image.Stretch = Stretch.Fill
             image.HorizontalAlignment = HorizontalAlignment.Stretch
             image.VerticalAlignment = VerticalAlignment.Stretch
@@ -608,7 +608,7 @@ Public Class WpfScriptedAnimation
             image.Name = name
             image.SetValue(Canvas.LeftProperty, CDbl(x))
             image.SetValue(Canvas.TopProperty, CDbl(y))
-            image.Opacity = CDbl(opacity)
+            image.Opacity = CDbl(opacity) / 100.0
             image.Stretch = Stretch.Fill
             image.HorizontalAlignment = HorizontalAlignment.Stretch
             image.VerticalAlignment = VerticalAlignment.Stretch
