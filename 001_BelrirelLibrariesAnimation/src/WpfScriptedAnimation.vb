@@ -568,13 +568,14 @@ Public Class WpfScriptedAnimation
             image.Stretch = Stretch.Fill
             image.HorizontalAlignment = HorizontalAlignment.Stretch
             image.VerticalAlignment = VerticalAlignment.Stretch
+            ' A negative width or height is left automatic, so the image takes its source's size.
             If width < 0 Then
-                image.Width = image.ActualWidth
+                image.Width = Double.NaN
             Else
                 image.Width = CDbl(width)
             End If
             If height < 0 Then
-                image.Height = image.ActualHeight
+                image.Height = Double.NaN
             Else
                 image.Height = CDbl(height)
             End If
@@ -613,12 +614,12 @@ Public Class WpfScriptedAnimation
             image.HorizontalAlignment = HorizontalAlignment.Stretch
             image.VerticalAlignment = VerticalAlignment.Stretch
             If width < 0 Then
-                image.Width = image.ActualWidth
+                image.Width = Double.NaN
             Else
                 image.Width = CDbl(width)
             End If
             If height < 0 Then
-                image.Height = image.ActualHeight
+                image.Height = Double.NaN
             Else
                 image.Height = CDbl(height)
             End If
