@@ -27,6 +27,7 @@ Public Class MyMenuItem
         _border.Opacity = 1.0
 
         AddLogicalChild(_border)
+        AddVisualChild(_border)
     End Sub
 
 #End Region
@@ -34,6 +35,24 @@ Public Class MyMenuItem
 #Region "Properties"
 
     Private _border As New Border
+
+#End Region
+
+#Region "Visual Tree"
+
+    ''' <summary>
+    ''' The border is the one visual child, so Control's layout measures and arranges it and it is
+    ''' drawn.
+    ''' </summary>
+    Protected Overrides ReadOnly Property VisualChildrenCount As Integer
+        Get
+            Return 1
+        End Get
+    End Property
+
+    Protected Overrides Function GetVisualChild(ByVal index As Integer) As Visual
+        Return _border
+    End Function
 
 #End Region
 
