@@ -443,8 +443,8 @@ Public Class WpfScriptedAnimation
                     'send event
                     ScriptTimedEvent(scriptedItem.BeginTime, scriptedItem.Arguments.Last)
                 ' These run on DispatcherTimers instead of the storyboard clock, so their begin
-                ' time counts from Begin in wall time and pausing or stopping the storyboard does
-                ' not hold them back.
+                ' time counts from Begin in wall time and pausing the storyboard does not hold
+                ' them back; Stop stops them.
                 Case "CREATEIMAGE", "HIDE", "SHOW", "OPACITY", "ZINDEX", "SETIMAGESOURCE"
                     'send event
                     ScriptTimedEvent(scriptedItem.BeginTime, scriptedItem)
