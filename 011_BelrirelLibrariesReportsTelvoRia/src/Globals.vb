@@ -1,5 +1,8 @@
 Imports Belrirel.Libraries.Data.EDMs.BelrirelMain
 
+' The tests run the NormativeResults module.
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Belrirel.Tests")>
+
 ''' <summary>
 ''' The connection the reports were last given (ReportData's constructor sets it), and the data and
 ''' helper that the NormativeResults module reads through.

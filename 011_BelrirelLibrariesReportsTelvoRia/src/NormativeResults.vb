@@ -464,11 +464,12 @@ Friend Module NormativeResults
 
             If testCompletionDate < dateOfBirth Then
                 _wordRecallTestAge = "Error"
+                Exit Sub
             Else
-                year = DateDiff(DateInterval.Year, dateOfBirth, testCompletionDate) - 1
+                year = DateDiff(DateInterval.Year, dateOfBirth, testCompletionDate) - IIf(Format(testCompletionDate, "MMdd") < Format(dateOfBirth, "MMdd"), 1, 0)
             End If
 
-            If dateOfBirth.Day > Now.Day Then
+            If dateOfBirth.Day > testCompletionDate.Day Then
                 month = DateDiff(DateInterval.Month, dateOfBirth, testCompletionDate) - 1
             Else
                 month = DateDiff(DateInterval.Month, dateOfBirth, testCompletionDate)
@@ -857,11 +858,12 @@ Friend Module NormativeResults
 
             If testCompletionDate < dateOfBirth Then
                 _patternRecallTestAge = "Error"
+                Exit Sub
             Else
-                year = DateDiff(DateInterval.Year, dateOfBirth, testCompletionDate) - 1
+                year = DateDiff(DateInterval.Year, dateOfBirth, testCompletionDate) - IIf(Format(testCompletionDate, "MMdd") < Format(dateOfBirth, "MMdd"), 1, 0)
             End If
 
-            If dateOfBirth.Day > Now.Day Then
+            If dateOfBirth.Day > testCompletionDate.Day Then
                 month = DateDiff(DateInterval.Month, dateOfBirth, testCompletionDate) - 1
             Else
                 month = DateDiff(DateInterval.Month, dateOfBirth, testCompletionDate)
@@ -1244,11 +1246,12 @@ Friend Module NormativeResults
 
             If testCompletionDate < dateOfBirth Then
                 _countingRecallTestAge = "Error"
+                Exit Sub
             Else
-                year = DateDiff(DateInterval.Year, dateOfBirth, testCompletionDate) - 1
+                year = DateDiff(DateInterval.Year, dateOfBirth, testCompletionDate) - IIf(Format(testCompletionDate, "MMdd") < Format(dateOfBirth, "MMdd"), 1, 0)
             End If
 
-            If dateOfBirth.Day > Now.Day Then
+            If dateOfBirth.Day > testCompletionDate.Day Then
                 month = DateDiff(DateInterval.Month, dateOfBirth, testCompletionDate) - 1
             Else
                 month = DateDiff(DateInterval.Month, dateOfBirth, testCompletionDate)
@@ -1618,11 +1621,12 @@ Friend Module NormativeResults
 
             If testCompletionDate < dateOfBirth Then
                 ComparativeResults._workingMemoryCompositeTestAge = "Error"
+                Exit Sub
             Else
-                year = DateDiff(DateInterval.Year, dateOfBirth, testCompletionDate) - 1
+                year = DateDiff(DateInterval.Year, dateOfBirth, testCompletionDate) - IIf(Format(testCompletionDate, "MMdd") < Format(dateOfBirth, "MMdd"), 1, 0)
             End If
 
-            If dateOfBirth.Day > Now.Day Then
+            If dateOfBirth.Day > testCompletionDate.Day Then
                 month = DateDiff(DateInterval.Month, dateOfBirth, testCompletionDate) - 1
             Else
                 month = DateDiff(DateInterval.Month, dateOfBirth, testCompletionDate)
@@ -2049,11 +2053,12 @@ Friend Module NormativeResults
 
                 If testCompletionDate < dateOfBirth Then
                     _workingMemoryProcessingSpeedTestAge = "Error"
+                    Exit Sub
                 Else
-                    year = DateDiff(DateInterval.Year, dateOfBirth, testCompletionDate) - 1
+                    year = DateDiff(DateInterval.Year, dateOfBirth, testCompletionDate) - IIf(Format(testCompletionDate, "MMdd") < Format(dateOfBirth, "MMdd"), 1, 0)
                 End If
 
-                If dateOfBirth.Day > Now.Day Then
+                If dateOfBirth.Day > testCompletionDate.Day Then
                     month = DateDiff(DateInterval.Month, dateOfBirth, testCompletionDate) - 1
                 Else
                     month = DateDiff(DateInterval.Month, dateOfBirth, testCompletionDate)

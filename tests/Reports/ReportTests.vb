@@ -133,6 +133,25 @@ Public Class ReportTests
         Assert.Equal(figures.TestAge.CountingRecall, figures.TestAge.WorkingMemoryProcessingSpeed)
     End Sub
 
+    <Fact>
+    Public Sub NormativeResultsTestAgesCountTheWholeYearsAndMonthsFromTheBirthToTheTest()
+        ' Born on 16 March 2010 and tested in June 2019, after the birthday, on a day of the month on
+        ' the other side of the 16th from today.
+        Dim fromThe16th = Today.Day > 15
+        Dim test = AddCompletedTest(New Date(2019, 6, If(fromThe16th, 10, 20)))
+        Globals._connectionString = _connectionString
+        ReportHeaderAndComments._testId = test.Id
+        ReportHeaderAndComments._dateOfBirth = New Date(2010, 3, 16)
+
+        NormativeResults.WordRecallTestAge()
+        NormativeResults.PatternRecallTestAge()
+        NormativeResults.CountingRecallTestAge()
+        NormativeResults.WorkingMemoryCompositeTestAge()
+
+        Assert.Equal(Enumerable.Repeat(If(fromThe16th, "9:2", "9:3"), 4),
+                     {_wordRecallTestAge, _patternRecallTestAge, _countingRecallTestAge, ComparativeResults._workingMemoryCompositeTestAge})
+    End Sub
+
     <Theory>
     <InlineData(83, "<7:0")>
     <InlineData(101, "8:0-8:5")>
