@@ -108,7 +108,7 @@ Friend Module NormativeResults
                     ElseIf _wordRecallStandardScore = "999" Then
                         ' A 999 cell is replaced with the 13:00-13:05 value prefixed with ">".
                         _wordRecallStandardScore = ">" & GetPipeSeparatedValue(wordRecallStandardScoreResource.ElementAt(0).Data, "13:00-13:05")
-                        If _wordRecallStandardScore = "999" Then
+                        If _wordRecallStandardScore = ">999" Then
                             _wordRecallStandardScore = ">139"
                         End If
                     Else
@@ -534,7 +534,7 @@ Friend Module NormativeResults
                         End If
                     ElseIf _patternRecallStandardScore = "999" Then
                         _patternRecallStandardScore = ">" & GetPipeSeparatedValue(patternRecallStandardScoreResource.ElementAt(0).Data, "13:00-13:05")
-                        If _patternRecallStandardScore = "999" Then
+                        If _patternRecallStandardScore = ">999" Then
                             _patternRecallStandardScore = ">139"
                         End If
                     Else
@@ -924,7 +924,7 @@ Friend Module NormativeResults
                         End If
                     ElseIf _countingRecallStandardScore = "999" Then
                         _countingRecallStandardScore = ">" & GetPipeSeparatedValue(countingRecallStandardScoreResource.ElementAt(0).Data, "13:00-13:05")
-                        If _countingRecallStandardScore = "999" Then
+                        If _countingRecallStandardScore = ">999" Then
                             _countingRecallStandardScore = ">128"
                         End If
                     Else
@@ -1938,7 +1938,7 @@ Friend Module NormativeResults
             ElseIf compValue > 76 Then
                 ageEquivalent = "<7:0"
             Else
-                ageEquivalent = CDbl(_workingMemoryProcessingSpeedRawScore) / 100
+                ageEquivalent = CDbl(_workingMemoryProcessingSpeedRawScore)
                 Dim comp As Double = CDbl(ageEquivalent)
                 ' Check if the value is less than 0.44 or greater than 0.76
                 If comp < 0.44 Then

@@ -28,7 +28,7 @@ Public Class ReportTests
         _person = New Person("Ann", "Lee", Today.AddMonths(-110).AddDays(-15), "R1") With {.Gender = "Female", .Class = "4A"}
         context.People.AddObject(_person)
         For Each row In {({"TelvoRia.Activation", "", "Institution=Hill School @1"}),
-                         ({"TelvoRia.WordRecall.StandardScore", "12", "8:6-8:11=111|9:0-9:5=104"}),
+                         ({"TelvoRia.WordRecall.StandardScore", "12", "8:6-8:11=111|9:0-9:5=104|13:00-13:05=999"}),
                          ({"TelvoRia.PatternRecall.StandardScore", "40", "9:0-9:5=97"}),
                          ({"TelvoRia.CountingRecall.StandardScore", "15", "9:0-9:5=113"}),
                          ({"TelvoRia.WorkingMemoryComposite.StandardScore", "45", "9:0-9:5=107"}),
@@ -150,6 +150,25 @@ Public Class ReportTests
 
         Assert.Equal(Enumerable.Repeat(If(fromThe16th, "9:2", "9:3"), 4),
                      {_wordRecallTestAge, _patternRecallTestAge, _countingRecallTestAge, ComparativeResults._workingMemoryCompositeTestAge})
+    End Sub
+
+    <Fact>
+    Public Sub NormativeResultsCapsA999CellAndLooksUpTheProcessingSpeedAgeEquivalentByItsRawScore()
+        Dim test = AddCompletedTest(Today)
+        Dim context As New Context(_connectionString)
+        context.Resources.AddObject(New Resource("TelvoRia.WorkingMemoryProcessingSpeed.AgeEquivalentRanges", "", "0.57=9:6"))
+        context.SaveChanges()
+        Globals._connectionString = _connectionString
+        ReportHeaderAndComments._testId = test.Id
+        ReportHeaderAndComments._ageBand = "13:00-13:05"
+        _workingMemoryProcessingSpeedRawScore = "0.57"
+        _workingMemoryCompositeRawScore = "45"
+
+        NormativeResults.WordRecallStandardScore()
+        NormativeResults.WorkingMemoryProcessingSpeedAgeEquivalent()
+
+        Assert.Equal(">139", _wordRecallStandardScore)
+        Assert.Equal("9:6", _workingMemoryProcessingSpeedAgeEquivalent)
     End Sub
 
     <Theory>
