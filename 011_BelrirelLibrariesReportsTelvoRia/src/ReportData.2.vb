@@ -38,7 +38,7 @@ Partial Public Class ReportData
                             Where p.Id = _studentIdentifier
                             Select p.Dob.ToShortDateString).SingleOrDefault
             .DateReportPrinted = Today.ToShortDateString
-            .AgeBand = GetAgeBand()
+            .AgeBand = GetAgeBand(If(test?.CompletionDate, test?.Date))
             If test IsNot Nothing Then
                 Dim completed = If(test.CompletionDate, test.Date)
                 .TestCompletedDate = String.Format("{0}/{1}/{2}", completed.Day.ToString("D2"), completed.Month.ToString("D2"), completed.Year.ToString("D2"))

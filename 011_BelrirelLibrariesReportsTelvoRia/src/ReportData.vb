@@ -129,7 +129,8 @@ Partial Public Class ReportData
 
     End Function
 
-    Public Function GetAgeBand() As String
+    ''' <summary>The student's age band on onDate, or today when no date is given.</summary>
+    Public Function GetAgeBand(Optional ByVal onDate As Date? = Nothing) As String
         Try
             Dim dob As String, dateRaised As Date, dateNow As Date
             Dim age = GetAge()
@@ -137,9 +138,9 @@ Partial Public Class ReportData
 
             dob = GetDob()
             dateRaised = New DateTime(CInt(dob.Substring(6, 4)), CInt(dob.Substring(3, 2)), CInt(dob.Substring(0, 2)))
-            'Get the current date and the date raised.
+            'Get the date of the band (today unless given) and the date raised.
             Dim diff As TimeSpan
-            Dim dateNow2 = DateTime.Now
+            Dim dateNow2 = If(onDate, DateTime.Now)
             diff = dateNow2 - dateRaised
             Dim d As Date = Date.MinValue + diff
 
@@ -1465,11 +1466,11 @@ Partial Public Class ReportData
                 Dim processingSpeedScore As String = _testResult.NormativeResults.RawScore.WorkingMemoryProcessingSpeed
 
                 ' A raw score already written as "<0.1" or ">1.13" is used as its text. A numeric
-                ' one is placed into the same three ranges again. Assigning the Double back to the
-                ' String variable writes it in the current culture, so 0.68 becomes "0.68", and
-                ' that text must equal a Value in the table.
+                ' one is placed into the same three ranges again. Assigning the Decimal back to the
+                ' String variable writes it in the current culture with the decimals it was written
+                ' with, so "0.70" stays "0.70", and that text must equal a Value in the table.
                 If processingSpeedScore.Contains("<") = False AndAlso processingSpeedScore.Contains(">") = False Then
-                    Dim speedScore = Double.Parse(_testResult.NormativeResults.RawScore.WorkingMemoryProcessingSpeed)
+                    Dim speedScore = Decimal.Parse(_testResult.NormativeResults.RawScore.WorkingMemoryProcessingSpeed)
                     If speedScore < 0.1 Then
                         processingSpeedScore = "<0.1"
                     ElseIf speedScore >= 0.1 AndAlso speedScore <= 1.13 Then
@@ -1496,10 +1497,7 @@ Partial Public Class ReportData
                         ElseIf _testResult.AgeBand = ">16:11" Then
                             Return GetPipeSeparatedValue(sss.Data, "16:6-16:11")
                         Else
-                            ' The middle case keys on GetAgeBand(), the pupil's age band today.
-                            ' The end cases and the other standard scores use _testResult.AgeBand
-                            ' instead.
-                            Return GetPipeSeparatedValue(sss.Data, GetAgeBand())
+                            Return GetPipeSeparatedValue(sss.Data, _testResult.AgeBand)
                         End If
 
                     Else

@@ -33,7 +33,7 @@ Public Class ReportTests
                          ({"TelvoRia.CountingRecall.StandardScore", "15", "9:0-9:5=113"}),
                          ({"TelvoRia.WorkingMemoryComposite.StandardScore", "45", "9:0-9:5=107"}),
                          ({"TelvoRia.WorkingMemoryProcessingSpeed.StandardScore", "0.68", "9:0-9:5=88"}),
-                         ({"TelvoRia.WorkingMemoryProcessingSpeed.StandardScore", "0.70", "9:0-9:5=86"}),
+                         ({"TelvoRia.WorkingMemoryProcessingSpeed.StandardScore", "0.70", "8:6-8:11=90|9:0-9:5=86"}),
                          ({"TelvoRia.StandardScoreToCentile", "", "104=61|107=68"}),
                          ({"TelvoRia.WordRecall.ConfidenceBand", "8", ""})}
             context.Resources.AddObject(New Resource(row(0), row(1), row(2)))
@@ -45,14 +45,14 @@ Public Class ReportTests
         If Directory.Exists(_folder) Then Directory.Delete(_folder, True)
     End Sub
 
-    Private Function AddCompletedTest(completed As Date) As Test
+    Private Function AddCompletedTest(completed As Date, Optional countingPart1 As Integer = 2500) As Test
         Dim context As New Context(_connectionString)
         Dim test As New Test("Belrirel Recall", "CommentBox1=Reads well.|CommentBox2=", completed, completed, "Completed") With {.PersonId = _person.Id}
         context.AddToTests(test)
         context.SaveChanges()
         For Each result In {New Result("Word Recall", "WORDS_SCORE=12|WORDS_LEVEL=4|WORDS_AVERAGE_TIMINGS=2500", completed),
                             New Result("Pattern Recall", "PATTERNS_SCORE=40|PATTERNS_LEVEL=5|PATTERNS_AVERAGE_TIMINGS=3000", completed),
-                            New Result("Counting Recall", "COUNTING_SCORE=15|COUNTING_LEVEL=3|COUNTING_PART_1_AVERAGE_TIMINGS=2500|COUNTING_PART_2_AVERAGE_TIMINGS=1250|COUNTING_PERCENT_CORRECT=50", completed)}
+                            New Result("Counting Recall", "COUNTING_SCORE=15|COUNTING_LEVEL=3|COUNTING_PART_1_AVERAGE_TIMINGS=" & countingPart1 & "|COUNTING_PART_2_AVERAGE_TIMINGS=1250|COUNTING_PERCENT_CORRECT=50", completed)}
             test.Results.Add(result)
         Next
         context.SaveChanges()
@@ -131,6 +131,17 @@ Public Class ReportTests
         Assert.Equal("N/A", figures.ConfidenceBand.PatternRecall)
         Assert.Equal("9:2", figures.TestAge.WorkingMemoryComposite)
         Assert.Equal(figures.TestAge.CountingRecall, figures.TestAge.WorkingMemoryProcessingSpeed)
+    End Sub
+
+    <Fact>
+    Public Sub GetTestLooksUpTheStandardScoresInTheAgeBandAtTheTestAndTheProcessingSpeedByItsTableKey()
+        ' Six months ago the student was 8:8; 2600 ms at 50 percent make log10(5.2) = 0.716, which the
+        ' table takes down to its key 0.70.
+        Dim test = AddCompletedTest(Today.AddMonths(-6), 2600)
+
+        Dim figures = New ReportData(_connectionString, _person.Id, test.Id).GetTest().NormativeResults
+
+        Assert.Equal({"111", "0.70", "90"}, {figures.StandardScore.WordRecall, figures.RawScore.WorkingMemoryProcessingSpeed, figures.StandardScore.WorkingMemoryProcessingSpeed})
     End Sub
 
     <Fact>
