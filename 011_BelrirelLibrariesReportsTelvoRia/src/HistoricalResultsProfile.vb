@@ -995,23 +995,23 @@ Public Class HistoricalResultsProfile
         Dim testResult As ReportData.TestResult
         Dim testResultDetail As ReportData.TestResult
         ' Comment blocks start 165 points apart (155, 320, 485, 650), and each heading sits 13
-        ' points above its text box. Each box is 215 points high, more than that spacing, so the
-        ' spacing sets how much text stays clear of the next heading.
+        ' points above its text box. Each box is 140 points high, so its text ends above the next
+        ' heading, and the last box's above the border at 810.
         For Each testResult In _reportData.HistoricalTestResults
             testResultDetail = testResult
             Select Case testCount
                 Case 1
                     graphics.DrawString("Assessor's Comment: " & testResultDetail.TestCompletedDate, pdfFont, brush, New PointF(35, 155))
-                    _pdfHelper.DrawTextMultiline(graphics, testResultDetail.AssessorComment, pdfFont, textBrush, New PdfRectangle(35, 168, 525, 215))
+                    _pdfHelper.DrawTextMultiline(graphics, testResultDetail.AssessorComment, pdfFont, textBrush, New PdfRectangle(35, 168, 525, 140))
                 Case 2
                     graphics.DrawString("Assessor's Comment: " & testResultDetail.TestCompletedDate, pdfFont, brush, New PointF(35, 320))
-                    _pdfHelper.DrawTextMultiline(graphics, testResultDetail.AssessorComment, pdfFont, textBrush, New PdfRectangle(35, 333, 525, 215))
+                    _pdfHelper.DrawTextMultiline(graphics, testResultDetail.AssessorComment, pdfFont, textBrush, New PdfRectangle(35, 333, 525, 140))
                 Case 3
                     graphics.DrawString("Assessor's Comment: " & testResultDetail.TestCompletedDate, pdfFont, brush, New PointF(35, 485))
-                    _pdfHelper.DrawTextMultiline(graphics, testResultDetail.AssessorComment, pdfFont, textBrush, New PdfRectangle(35, 498, 525, 215))
+                    _pdfHelper.DrawTextMultiline(graphics, testResultDetail.AssessorComment, pdfFont, textBrush, New PdfRectangle(35, 498, 525, 140))
                 Case 4
                     graphics.DrawString("Assessor's Comment: " & testResultDetail.TestCompletedDate, pdfFont, brush, New PointF(35, 650))
-                    _pdfHelper.DrawTextMultiline(graphics, testResultDetail.AssessorComment, pdfFont, textBrush, New PdfRectangle(35, 663, 525, 215))
+                    _pdfHelper.DrawTextMultiline(graphics, testResultDetail.AssessorComment, pdfFont, textBrush, New PdfRectangle(35, 663, 525, 140))
             End Select
 
             testCount += 1

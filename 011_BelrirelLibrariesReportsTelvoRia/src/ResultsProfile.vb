@@ -592,7 +592,7 @@ new PdfRectangle(480, 455, 80, 13))
                 New PointF(35, 620))
 
         font = New PdfStandardFont(PdfFontFamily.Helvetica, 10)
-        _pdfHelper.DrawTextMultiline(graphics, oReportData.AssessorsComments(), font, brush, New PdfRectangle(35, 635, 525, 215))
+        _pdfHelper.DrawTextMultiline(graphics, oReportData.AssessorsComments(), font, brush, New PdfRectangle(35, 635, 525, 170))
 
         ' copyright
         font = New PdfStandardFont(PdfFontFamily.Helvetica, 8)
