@@ -57,7 +57,11 @@ Public Class Mouse
        Dim c As WpfScriptedAnimation
        Dim t As WpfScriptedAnimation
 
-       ' Only the end point is rounded. Math.Round rounds halves to even, so 2.5 becomes 2.
+       ' Both points are rounded, so they are written without a decimal separator, which would be a
+       ' comma in some cultures and shift the script's arguments. Math.Round rounds halves to even,
+       ' so 2.5 becomes 2.
+       startPoint.X = Math.Round(startPoint.X)
+       startPoint.Y = Math.Round(startPoint.Y)
        endPoint.X = Math.Round(endPoint.X)
        endPoint.Y = Math.Round(endPoint.Y)
 

@@ -59,7 +59,10 @@ Public Class Mouse
     End Sub
 
     Public Shared Sub MoveCursor(ByVal parent As Panel, ByVal startPoint As Point, ByVal endPoint As Point)
-        ' make sure this is rounded
+        ' make sure this is rounded; the start point too, so neither is written with a decimal
+        ' separator, which is a comma in some cultures and would shift the script's arguments
+        startPoint.X = Math.Round(startPoint.X)
+        startPoint.Y = Math.Round(startPoint.Y)
         endPoint.X = Math.Round(endPoint.X)
         endPoint.Y = Math.Round(endPoint.Y)
 
