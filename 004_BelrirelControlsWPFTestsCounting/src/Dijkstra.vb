@@ -39,9 +39,9 @@ Public Class Dijkstra
         Dim min As Integer = Integer.MaxValue 'MaxValue means infinity 
         Dim index As Integer = 0
         For i As Integer = 0 To rank - 1
-            ' Only unfinished vertices with a positive distance are candidates. A negative
-            ' distance means the vertex has not been reached yet.
-            If C(i) <> -1 AndAlso D(i) > 0 AndAlso D(i) < min Then
+            ' Only unfinished vertices that have been reached are candidates, one at distance 0
+            ' too. A negative distance means the vertex has not been reached yet.
+            If C(i) <> -1 AndAlso D(i) >= 0 AndAlso D(i) < min Then
                 ' From vertex 1 (distance = 0) to vertex i, compare which one is more smaller
                 min = D(i)
                 ' select one vertex with smallest distance

@@ -15,10 +15,10 @@ Module MyExtensions
         target.RenderTransform = transform
 
         Dim animationY As DoubleAnimation
-        animationY = New DoubleAnimation(startPoint.Y, endPoint.Y - startPoint.Y, TimeSpan.FromSeconds(10))
+        animationY = New DoubleAnimation(startPoint.Y, endPoint.Y, TimeSpan.FromSeconds(10))
 
         Dim animationX As DoubleAnimation
-        animationX = New DoubleAnimation(startPoint.X, endPoint.X - startPoint.X, TimeSpan.FromSeconds(10))
+        animationX = New DoubleAnimation(startPoint.X, endPoint.X, TimeSpan.FromSeconds(10))
 
         ' Both axes animate over the same 10 seconds.
         transform.BeginAnimation(TranslateTransform.XProperty, animationX)

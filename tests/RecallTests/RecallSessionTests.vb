@@ -99,4 +99,12 @@ Public Class RecallSessionTests
         Assert.Equal("WORDS_SCORE=3|WORDS_LEVEL=3|WORDS_AVERAGE_TIMINGS=2000", session.ResultData())
     End Sub
 
+    ' Vertex 1 lies at distance 0 from the source; vertex 2 is reached only through it.
+    <Fact>
+    Public Sub DijkstraReachesAVertexThroughAZeroWeightEdge()
+        Dim graph As New Dijkstra(3, {{-1, 0, -1}, {-1, -1, 5}, {-1, -1, -1}})
+        graph.Run()
+        Assert.Equal({0, 0, 5}, graph.D)
+    End Sub
+
 End Class
