@@ -62,14 +62,15 @@ Public Class TelvoRiaMenu
 
             ' Initialize the menu items.
             Dim studentI = Integer.Parse(_studentId)
-            ' Sorting by Id descending and then taking the last element yields the open record
-            ' with the smallest Id; with no open record the result is Nothing.
+            ' Sorting by Id descending and then taking the first element yields the open record
+            ' with the highest Id, the one the exit handlers write to; with no open record the
+            ' result is Nothing.
             Dim test = (From t In _dataContext.Tests
                         Where ((t.PersonId = CInt(studentId)) AndAlso
                             (t.Name = "Belrirel Recall") AndAlso
                             (t.CompletionState = "Not Completed"))
                         Order By t.Id Descending
-                        Select t).ToList().Select(Function(t) t).LastOrDefault
+                        Select t).ToList().Select(Function(t) t).FirstOrDefault
             ' Each value follows one pattern: empty means not yet taken, "Excluded" or "Abandoned"
             ' hides the item, and anything else is a completion timestamp that shows the item as
             ' done and disabled.
@@ -528,6 +529,9 @@ Public Class TelvoRiaMenu
         Catch ex As Exception
             Dim eh As New Libraries.Logging.ExceptionHandler
             eh.HandleError(ex)
+            ' The test did not start, e.g. for want of its items, so the menu is usable again.
+            PatternRecallMenuItem.Enable = True
+            EnableMenus()
         End Try
 
     End Sub
@@ -563,6 +567,9 @@ Public Class TelvoRiaMenu
         Catch ex As Exception
             Dim eh As New Libraries.Logging.ExceptionHandler
             eh.HandleError(ex)
+            ' The test did not start, e.g. for want of its items, so the menu is usable again.
+            WordRecallMenuItem.Enable = True
+            EnableMenus()
         End Try
 
     End Sub
