@@ -285,7 +285,7 @@ Partial Public Class AdministratorForm
 #End Region
 
     ''' <summary>
-    ''' Shows 012's activation form with the stored activation settings and stores what it hands back.
+    ''' Shows the security library's activation form with the stored activation settings and stores what it hands back.
     ''' </summary>
     Private Sub ResetLicenseInformationHotLabel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ResetLicenseInformationHotLabel.Click
         Try

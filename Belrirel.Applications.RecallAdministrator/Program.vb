@@ -61,8 +61,8 @@ Module Program
     End Sub
 
     ''' <summary>
-    ''' Offers 012's activation form. A new activation is stored and the mode decided again from
-    ''' it; Skip and Cancel go on in the mode there is.
+    ''' Offers the security library's activation form. A new activation is stored and the mode
+    ''' decided again from it; Skip and Cancel go on in the mode there is.
     ''' </summary>
     Friend Sub OfferActivation()
         Dim context As New Context(_connectionString)

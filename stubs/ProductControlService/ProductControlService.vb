@@ -1,5 +1,5 @@
-' Stand-in for the licence service that 012's ProductControlClient calls: a basic HTTP service on
-' this machine that refuses every activation. Only Activate, the one operation the program calls.
+' Stand-in for the licence service that the security library's ProductControlClient calls: a basic
+' HTTP service on this machine that refuses every activation. Only Activate, the one operation the program calls.
 Imports System.ServiceModel
 
 <ServiceContract()>
