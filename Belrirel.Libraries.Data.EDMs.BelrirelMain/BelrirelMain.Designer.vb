@@ -21,7 +21,7 @@ Public Module [Global]
 
         Dim temp As String = connectionStringConfig
         ' Only the first "|" separates the provider; the connection string may hold more.
-        Dim sdata As String() = temp.Split(New Char() {CChar("|")}, 2)
+        Dim sdata As String() = temp.Split(New Char() {"|"c}, 2)
 
         Dim provider As String = sdata(0)
         Dim conn As String = sdata(1)
@@ -57,7 +57,7 @@ Public Module [Global]
         Dim temp As String = connectionStringConfig
 
         ' Only the first "|" separates the provider; the connection string may hold more.
-        Dim sdata As String() = temp.Split(New Char() {CChar("|")}, 2)
+        Dim sdata As String() = temp.Split(New Char() {"|"c}, 2)
 
         Dim provider, type, conn As String
 
@@ -86,10 +86,10 @@ Public Module [Global]
 
         ' Names match whole and in any case, as GenerateDataElement stores them lowercased; the
         ' value is all that follows the first "=".
-        Dim sElem = If(data, "").Split(CChar("|")).ToList().Find(Function(s) s.ToLower().StartsWith(elementName.ToLower() & "="))
+        Dim sElem = If(data, "").Split("|"c).ToList().Find(Function(s) s.ToLower().StartsWith(elementName.ToLower() & "="))
         If (Not IsNothing(sElem)) Then
 
-            Dim sVal = sElem.Split(New Char() {CChar("=")}, 2)
+            Dim sVal = sElem.Split(New Char() {"="c}, 2)
             Return sVal(1)
 
         End If
@@ -104,7 +104,7 @@ Public Module [Global]
             data += "|"
         End If
 
-        Dim sData = data.Split(CChar("|"))
+        Dim sData = data.Split("|"c)
         Dim index = Array.FindIndex(sData, Function(s) s.ToLower().StartsWith(elementName.ToLower() & "="))
         If (index >= 0) Then
 
