@@ -19,9 +19,8 @@ Public Module [Global]
 
         Dim model As String = "metadata=res://*/Belrirel.Libraries.Data.EDMs.BelrirelMain.BelrirelMain.csdl|         res://*/Belrirel.Libraries.Data.EDMs.BelrirelMain.BelrirelMain?type.ssdl|         res://*/Belrirel.Libraries.Data.EDMs.BelrirelMain.BelrirelMain.msl;provider=?provider;provider connection string=""?connection_string"""
 
-        Dim temp As String = connectionStringConfig
         ' Only the first "|" separates the provider; the connection string may hold more.
-        Dim sdata As String() = temp.Split(New Char() {"|"c}, 2)
+        Dim sdata As String() = connectionStringConfig.Split(New Char() {"|"c}, 2)
 
         Dim provider As String = sdata(0)
         Dim conn As String = sdata(1)
@@ -54,10 +53,8 @@ Public Module [Global]
 
         Dim model As String = "metadata=.\BelrirelMain.csdl|         .\BelrirelMain?type.ssdl|         .\BelrirelMain.msl;provider=?provider;provider connection string=""?connection_string"""
 
-        Dim temp As String = connectionStringConfig
-
         ' Only the first "|" separates the provider; the connection string may hold more.
-        Dim sdata As String() = temp.Split(New Char() {"|"c}, 2)
+        Dim sdata As String() = connectionStringConfig.Split(New Char() {"|"c}, 2)
 
         Dim provider, type, conn As String
 
