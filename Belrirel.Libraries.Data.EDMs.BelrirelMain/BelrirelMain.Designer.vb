@@ -117,8 +117,8 @@ Public Module [Global]
 
     Public Function GetEntitySetFullName(ByVal mdw As MetadataWorkspace, ByVal entityName As String) As String
 
-        Dim es = mdw.GetItems(Of EntityContainer)(DataSpace.CSpace).First()
-        Dim eset = (From e In es.BaseEntitySets
+        Dim container = mdw.GetItems(Of EntityContainer)(DataSpace.CSpace).First()
+        Dim eset = (From e In container.BaseEntitySets
                    Where (e.ElementType.Name = entityName))
         Dim entityContainerName As String = eset.First().EntityContainer.Name
         Return entityContainerName & "." & eset.First().Name
