@@ -120,8 +120,7 @@ Public Module [Global]
         Dim container = mdw.GetItems(Of EntityContainer)(DataSpace.CSpace).First()
         Dim eset = (From e In container.BaseEntitySets
                    Where (e.ElementType.Name = entityName))
-        Dim entityContainerName As String = eset.First().EntityContainer.Name
-        Return entityContainerName & "." & eset.First().Name
+        Return eset.First().EntityContainer.Name & "." & eset.First().Name
     End Function
 
 End Module
