@@ -60,7 +60,7 @@ Friend Class ActivationForm
 
     End Sub
 
-    Private Sub RegistrationForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ActivationForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         'If we get this far then we really have to show something
