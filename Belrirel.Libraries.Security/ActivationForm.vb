@@ -66,13 +66,13 @@ Friend Class ActivationForm
         'If we get this far then we really have to show something
         'Get the settings file - because we can safely assume that
         'we have one at this point
-        LicenceeTextBox.Text = GetPipeSeparatedValue(_activationSettings, "Licencee").ToString()
+        LicenceeTextBox.Text = GetPipeSeparatedValue(_activationSettings, "Licencee")
         ' Institution is stored as "name @ postcode", e.g. "Hillside School @ AB1 2CD". With no "
         ' @ " in the value, First and Last both return the whole string, so this box and the
         ' postcode box get the same text.
-        InstitutionTextBox.Text = GetPipeSeparatedValue(_activationSettings, "Institution").ToString().Split(New String() {" @ "}, StringSplitOptions.None).First
-        PostcodeTextBox.Text = GetPipeSeparatedValue(_activationSettings, "Institution").ToString().Split(New String() {" @ "}, StringSplitOptions.None).Last
-        EmailTextBox.Text = GetPipeSeparatedValue(_activationSettings, "Email").ToString()
+        InstitutionTextBox.Text = GetPipeSeparatedValue(_activationSettings, "Institution").Split(New String() {" @ "}, StringSplitOptions.None).First
+        PostcodeTextBox.Text = GetPipeSeparatedValue(_activationSettings, "Institution").Split(New String() {" @ "}, StringSplitOptions.None).Last
+        EmailTextBox.Text = GetPipeSeparatedValue(_activationSettings, "Email")
 
         ' Focus goes to the first empty field in on-screen order; when all are filled, the serial
         ' number is next.
