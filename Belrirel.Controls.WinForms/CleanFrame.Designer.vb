@@ -100,7 +100,7 @@ Partial Class CleanFrame
         Me.MinimisePictureBox.TabIndex = 24
         Me.MinimisePictureBox.TabStop = False
         '
-        'AdvancedCleanFrame
+        'CleanFrame
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -111,7 +111,7 @@ Partial Class CleanFrame
         Me.Controls.Add(Me.ClosePictureBox)
         Me.Controls.Add(Me.TextAutoSizeLabel)
         Me.Controls.Add(Me.CaptionPanel)
-        Me.Name = "AdvancedCleanFrame"
+        Me.Name = "CleanFrame"
         Me.Size = New System.Drawing.Size(321, 264)
         Me.CaptionPanel.ResumeLayout(False)
         CType(Me.MaximisePictureBox, System.ComponentModel.ISupportInitialize).EndInit()
