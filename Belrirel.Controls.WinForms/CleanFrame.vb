@@ -58,7 +58,7 @@ Public Class CleanFrame
             Me.TextAutoSizeLabel.Font = Me.lblText.Font
             ' Passes Nothing as the sender, so CleanFrameResize handlers get Nothing when the font
             ' changes.
-            Call BelrirelFrame_Resize(Nothing, New System.EventArgs)
+            Call CleanFrame_Resize(Nothing, New System.EventArgs)
         End Set
     End Property
 
@@ -147,11 +147,11 @@ Public Class CleanFrame
         WinFormsPanel.DrawBorder(e.Graphics, Me.ClientRectangle, Me._highlightColor, Me._shadowColor)
     End Sub
 
-    Private Sub BelrirelFrame_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Call BelrirelFrame_Resize(sender, e)
+    Private Sub CleanFrame_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Call CleanFrame_Resize(sender, e)
     End Sub
 
-    Private Sub BelrirelFrame_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub CleanFrame_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         'set height/width of title bar
         Me.lblText.Location = New System.Drawing.Point(5, 5)
         ' For example, if the measuring label is 29 px high, the caption panel becomes 34 px high.
