@@ -141,7 +141,7 @@ Public Class ComboListBox
 
 #Region "Event Handlers"
 
-    Private Sub BelrirelMultiSelectComboBox_FontChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FontChanged
+    Private Sub ComboListBox_FontChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FontChanged
         ' The child fonts are set by hand. The layout is then redone because the combo box height
         ' follows its font.
         Me.cboComboBox.Font = Me.Font
@@ -149,7 +149,7 @@ Public Class ComboListBox
         ResizeControls(sender, e)
     End Sub
 
-    Private Sub BelrirelMultiSelectComboBox_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub ComboListBox_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ResizeControls(sender, e)
     End Sub
 
