@@ -55,14 +55,14 @@ Partial Class ComboListBox
         Me.lstListBox.Size = New System.Drawing.Size(120, 95)
         Me.lstListBox.TabIndex = 2
         '
-        'BelrirelComboListBox
+        'ComboListBox
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.lstListBox)
         Me.Controls.Add(Me.btnShowListBox)
         Me.Controls.Add(Me.cboComboBox)
-        Me.Name = "BelrirelComboListBox"
+        Me.Name = "ComboListBox"
         Me.Size = New System.Drawing.Size(358, 150)
         Me.ResumeLayout(False)
         Me.PerformLayout()
