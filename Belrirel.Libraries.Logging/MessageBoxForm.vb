@@ -382,9 +382,9 @@ Public Class MessageBoxForm
     '''''''''''''''''''
     ' Form Events
     '''''''''''''''''''
-    Private Sub lfrMain_TitleBarMouseDown(ByVal sender As Object, _
-                                          ByVal e As System.Windows.Forms.MouseEventArgs) _
-                                          Handles MainCleanFrame.TitleBarMouseDown
+    Private Sub MainCleanFrame_TitleBarMouseDown(ByVal sender As Object, _
+                                                 ByVal e As System.Windows.Forms.MouseEventArgs) _
+                                                 Handles MainCleanFrame.TitleBarMouseDown
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
 
@@ -404,9 +404,9 @@ Public Class MessageBoxForm
     End Sub
 
 
-    Private Sub lfrMain_TitleBarMouseMove(ByVal sender As Object, _
-                                          ByVal e As System.Windows.Forms.MouseEventArgs) _
-                                          Handles MainCleanFrame.TitleBarMouseMove
+    Private Sub MainCleanFrame_TitleBarMouseMove(ByVal sender As Object, _
+                                                 ByVal e As System.Windows.Forms.MouseEventArgs) _
+                                                 Handles MainCleanFrame.TitleBarMouseMove
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
 
