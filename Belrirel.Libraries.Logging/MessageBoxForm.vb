@@ -359,7 +359,7 @@ Public Class MessageBoxForm
             If sz.Width > maxFrameSize.Width Then
                 Me.Width = CInt(sz.Width)
             Else
-                Me.Width = CInt(messageLineWidth + MessageLabel.Left)
+                Me.Width = messageLineWidth + MessageLabel.Left
             End If
 
             Me.Width = Me.Width - 48
