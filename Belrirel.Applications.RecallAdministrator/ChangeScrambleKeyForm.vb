@@ -26,7 +26,7 @@ Public Class ChangeScrambleKeyForm
     Private Sub ChangeScrambleKeyForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
     End Sub
 
-    Private Sub ChangePasswordForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub ChangeScrambleKeyForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         '   Set Title
         MainCleanFrame.Title = String.Format(MainCleanFrame.Title, _applicationTitle)
         Text = MainCleanFrame.Title
@@ -83,13 +83,13 @@ Public Class ChangeScrambleKeyForm
             ' open; the FormClosed handler sends it back.
             BlockMouse()
             Dim messageBoxForm As MessageBoxForm = New MessageBoxForm(_errorString, Text, MessageBoxButtons.OK, Color.Red, Color.Red, Color.White, MessageBoxForm.MessageBoxIcon.Warning, False)
-            AddHandler messageBoxForm.FormClosed, AddressOf UnblockChangePasswordForm
+            AddHandler messageBoxForm.FormClosed, AddressOf UnblockChangeScrambleKeyForm
             messageBoxForm.ShowDialog(Me)
             _cancelCloseForm = True
         End If
     End Sub
 
-    Private Sub UnblockChangePasswordForm(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub UnblockChangeScrambleKeyForm(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
         UnblockMouse()
     End Sub
 

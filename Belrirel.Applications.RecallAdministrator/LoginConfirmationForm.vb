@@ -56,7 +56,7 @@ Public Class LoginConfirmationForm
             'Failed to login - Output Warning.
             BlockMouse()
             Dim warningForm As New MessageBoxForm
-            AddHandler warningForm.FormClosed, AddressOf UnblockSelectPersonForm
+            AddHandler warningForm.FormClosed, AddressOf UnblockLoginConfirmationForm
             With warningForm
                 .buttons = MessageBoxButtons.OK
                 .Title = Me.Text
@@ -75,7 +75,7 @@ Public Class LoginConfirmationForm
         End Try
     End Sub
 
-    Private Sub UnblockSelectPersonForm(sender As Object, e As FormClosedEventArgs)
+    Private Sub UnblockLoginConfirmationForm(sender As Object, e As FormClosedEventArgs)
         UnblockMouse()
     End Sub
     Private Sub CleanFrameMain_TitleBarMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MainCleanFrame.TitleBarMouseDown
