@@ -38,41 +38,41 @@ Public Class ChangeScrambleKeyForm
     End Sub
 
     Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
-        Dim _errorString As String = ""
-        ' Each failing check overwrites _errorString, so only the last one is shown: a mismatch
+        Dim errorString As String = ""
+        ' Each failing check overwrites errorString, so only the last one is shown: a mismatch
         ' beats an empty key, and an empty key beats a short one.
         If NewPasswordTextBox.Text.Length < 7 Then
-            _errorString = "Scramble key is too short!|Please enter your new scramble key with 7 or more characters.||"
+            errorString = "Scramble key is too short!|Please enter your new scramble key with 7 or more characters.||"
             NewPasswordTextBox.Focus()
         End If
 
         ' SingleOrDefault gives Nothing when the entry is missing and throws if the name occurs
         ' twice.
-        Dim _scrambleKeyEntry = (From br In _database.Resources.ToList
-                                Where br.Name = "TelvoRia.ScrambleKey"
-                                Select br).SingleOrDefault
+        Dim scrambleKeyEntry = (From resource In _database.Resources.ToList
+                                Where resource.Name = "TelvoRia.ScrambleKey"
+                                Select resource).SingleOrDefault
 
         '   Validate the entry form
         If NewPasswordTextBox.Text = "" Then
-            _errorString = "Missing new scramble key!|Please enter your new scramble key.||"
+            errorString = "Missing new scramble key!|Please enter your new scramble key.||"
             NewPasswordTextBox.Focus()
         End If
         If ConfirmNewPasswordTextBox.Text <> NewPasswordTextBox.Text Then
-            _errorString = "Invalid scramble key confirmation!|Please confirm your new scramble key.||"
+            errorString = "Invalid scramble key confirmation!|Please confirm your new scramble key.||"
             ConfirmNewPasswordTextBox.Focus()
         End If
         ' Only a valid key is taken; the entry is added when none exists.
-        If _errorString = "" Then
-            If IsNothing(_scrambleKeyEntry) Then
-                _scrambleKeyEntry = New BelrirelMain.Resource("TelvoRia.ScrambleKey", "")
-                _database.Resources.AddObject(_scrambleKeyEntry)
+        If errorString = "" Then
+            If IsNothing(scrambleKeyEntry) Then
+                scrambleKeyEntry = New BelrirelMain.Resource("TelvoRia.ScrambleKey", "")
+                _database.Resources.AddObject(scrambleKeyEntry)
             End If
             ' The stored value and ScrambleKey both carry a leading "$" before the typed key.
-            _scrambleKeyEntry.Data = "$" & NewPasswordTextBox.Text
-            _scrambleKey = _scrambleKeyEntry.Data
+            scrambleKeyEntry.Data = "$" & NewPasswordTextBox.Text
+            _scrambleKey = scrambleKeyEntry.Data
         End If
 
-        If _errorString = "" Then
+        If errorString = "" Then
             _database.SaveChanges()
 
             '   Valid Entry
@@ -82,7 +82,7 @@ Public Class ChangeScrambleKeyForm
             ' The transparent layer covers the dialog so it takes no clicks while the warning is
             ' open; the FormClosed handler sends it back.
             BlockMouse()
-            Dim messageBoxForm As MessageBoxForm = New MessageBoxForm(_errorString, Text, MessageBoxButtons.OK, Color.Red, Color.Red, Color.White, MessageBoxForm.MessageBoxIcon.Warning, False)
+            Dim messageBoxForm As MessageBoxForm = New MessageBoxForm(errorString, Text, MessageBoxButtons.OK, Color.Red, Color.Red, Color.White, MessageBoxForm.MessageBoxIcon.Warning, False)
             AddHandler messageBoxForm.FormClosed, AddressOf UnblockChangeScrambleKeyForm
             messageBoxForm.ShowDialog(Me)
             _cancelCloseForm = True
