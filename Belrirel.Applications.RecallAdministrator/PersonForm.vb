@@ -54,7 +54,7 @@ Public Class PersonForm
 
                 'A new test for a student is implied if an excluded test is fully completed
                 'Create new test
-                Dim rTest As New Belrirel.Libraries.Data.EDMs.BelrirelMain.Test With _
+                Dim newTest As New Belrirel.Libraries.Data.EDMs.BelrirelMain.Test With _
                                 {.CompletionState = "Not Completed", _
                                 .Data = "CountingRecall=|PatternRecall=|WordRecall=|CommentBox1=|CommentBox2=", _
                                 .Date = Date.Now, _
@@ -63,7 +63,7 @@ Public Class PersonForm
 
                 ' This SaveChanges also writes the old test's completion and any other pending
                 ' edits in the context, ahead of the caller's own save.
-                _context.AddToTests(rTest)
+                _context.AddToTests(newTest)
                 _context.SaveChanges()
             End If
         End If
@@ -194,35 +194,35 @@ Public Class PersonForm
                 MainCleanFrame.Title = String.Format(MainCleanFrame.Title, _applicationTitle, "Edit Student")
 
                 ' Mark test components that have already been done
-                Dim ls As String
-                Dim lp As String
-                Dim lc As String
+                Dim wordRecall As String
+                Dim patternRecall As String
+                Dim countingRecall As String
                 ' Takes the person's last test in list order, whatever its completion state. Last
                 ' throws when the person has no tests, so Edit mode expects at least one.
-                Dim ltest = (From t In _context.Tests.ToList() Where t.PersonId = Person.Id Select t).Last
+                Dim lastTest = (From t In _context.Tests.ToList() Where t.PersonId = Person.Id Select t).Last
 
-                ls = GetPipeSeparatedValue(ltest.Data, "WordRecall")
-                lp = GetPipeSeparatedValue(ltest.Data, "PatternRecall")
-                lc = GetPipeSeparatedValue(ltest.Data, "CountingRecall")
+                wordRecall = GetPipeSeparatedValue(lastTest.Data, "WordRecall")
+                patternRecall = GetPipeSeparatedValue(lastTest.Data, "PatternRecall")
+                countingRecall = GetPipeSeparatedValue(lastTest.Data, "CountingRecall")
 
                 ' A "/" in a component's value marks it done. Its box is disabled so it cannot be
                 ' excluded or included again, and the visible Done label feeds the warning in
                 ' btnOK_Click.
-                If ls.Contains("/") Then
+                If wordRecall.Contains("/") Then
                     WordRecallStatusLabel.Visible = True
                     WordRecallCheckBox.Enabled = False
                 Else
                     WordRecallStatusLabel.Visible = False
                 End If
 
-                If lp.Contains("/") Then
+                If patternRecall.Contains("/") Then
                     PatternRecallStatusLabel.Visible = True
                     PatternRecallCheckBox.Enabled = False
                 Else
                     PatternRecallStatusLabel.Visible = False
                 End If
 
-                If lc.Contains("/") Then
+                If countingRecall.Contains("/") Then
                     CountingRecallStatusLabel.Visible = True
                     CountingRecallCheckBox.Enabled = False
                 Else
@@ -564,12 +564,12 @@ Public Class PersonForm
 
     End Function
 
-    Public Function ValidAge(ByVal d1 As Date, ByVal d2 As Date) As Boolean
+    Public Function ValidAge(ByVal dob As Date, ByVal onDate As Date) As Boolean
 
         ' The limit is 3 x 365 days with no leap day allowed for, and the test is strictly
         ' greater. From 1 Jan 2021 to 1 Jan 2024, both at midnight, the gap is exactly 1095 days
         ' and fails.
-        If (d2.Subtract(d1).TotalDays > 1095) Then
+        If (onDate.Subtract(dob).TotalDays > 1095) Then
             Return True
         Else
             Return False
