@@ -279,7 +279,7 @@ Public Class MessageBoxForm
     Private Sub Button_Click(sender As Object, e As EventArgs)
         ' The result is stored before closing, so it can be read once ShowDialog returns.
         _dialogResult = DirectCast(sender, Button).DialogResult
-        CType(Me, Form).Close()
+        Close()
     End Sub
 
     Private Sub MessageBoxForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load

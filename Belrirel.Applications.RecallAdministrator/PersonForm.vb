@@ -593,7 +593,7 @@ Public Class PersonForm
     Private Sub dtpDob_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DobDateTimePicker.ValueChanged
         Dim age As String = AgeString(DobDateTimePicker.Value)
         ' Converting the month part to Integer drops the leading zero, so "7:03" shows as "7Y 3M".
-        lblAge.Text = age.Split(CType(":", Char))(0).ToString & "Y " & CType(age.Split(CType(":", Char))(1), Integer).ToString("#0") & "M"
+        lblAge.Text = age.Split(":"c)(0) & "Y " & CType(age.Split(":"c)(1), Integer).ToString("#0") & "M"
     End Sub
 
     Private Sub UnblockPersonForm(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
