@@ -166,9 +166,8 @@ Public Class MessageBoxForm
             Dim l As New Label()
             l.Text = MainCleanFrame.Title
             Dim g As Graphics = l.CreateGraphics()
-            Dim str As String = l.Text
             Dim f As New Font("Microsoft Sans Serif", 12)
-            Dim stringSize As SizeF = g.MeasureString(str, f)
+            Dim stringSize As SizeF = g.MeasureString(l.Text, f)
 
             Dim size As New SizeF
             size.Width = messageLineWidth + MessageLabel.Left

@@ -793,7 +793,6 @@ Public Class PersonForm
     Public Function AgeString(ByVal dob As Date) As String
         ' A 29 February birthday is replaced before the New Date call below, which would otherwise
         ' build 29 February in a non-leap current year and throw.
-        Dim retAgeString As String
 
         ' Exception for leap year
         If dob.Month = 2 And dob.Day = 29 Then
@@ -823,9 +822,7 @@ Public Class PersonForm
         If MonthAge < 0 Then MonthAge = 0 Else MonthAge = MonthAge Mod 12
 
         'Create age string
-        retAgeString = YearAge.ToString("#0") & ":" & MonthAge.ToString("00")
-
-        Return retAgeString
+        Return YearAge.ToString("#0") & ":" & MonthAge.ToString("00")
 
     End Function
 
