@@ -140,10 +140,10 @@ Public Class MessageBoxForm
             messageLines = value.Split("|"c)
             ' Determine the width of each line in the new message, and save the largest value.
             messageLineWidth = 0
-            For Each v As String In messageLines
+            For Each line As String In messageLines
                 ' The measuring label is AutoSize, so its Width follows its text. This loop keeps
                 ' the widest line.
-                LongestMessageLineLabel.Text = v
+                LongestMessageLineLabel.Text = line
                 If LongestMessageLineLabel.Width > messageLineWidth Then
                     messageLineWidth = LongestMessageLineLabel.Width
                 End If
@@ -163,11 +163,11 @@ Public Class MessageBoxForm
             MessageLabel.Height = LongestMessageLineLabel.Height * (messageLines.Count + 1)
 
             ' set form Width
-            Dim l As New Label()
-            l.Text = MainCleanFrame.Title
-            Dim g As Graphics = l.CreateGraphics()
+            Dim titleLabel As New Label()
+            titleLabel.Text = MainCleanFrame.Title
+            Dim g As Graphics = titleLabel.CreateGraphics()
             Dim f As New Font("Microsoft Sans Serif", 12)
-            Dim stringSize As SizeF = g.MeasureString(l.Text, f)
+            Dim stringSize As SizeF = g.MeasureString(titleLabel.Text, f)
 
             Dim size As New SizeF
             size.Width = messageLineWidth + MessageLabel.Left
@@ -185,7 +185,7 @@ Public Class MessageBoxForm
 
             f.Dispose()
             g.Dispose()
-            l.Dispose()
+            titleLabel.Dispose()
 
         End Set
     End Property
