@@ -56,7 +56,7 @@ Partial Public Class AdministratorForm
             RegisterSplitContainer.Panel2Collapsed = True
             'you need to do a recursive find on all the kephandlers
             'for every control on the form
-            AssignKeyPressEventHandler(Me)
+            AssignKeyDownEventHandler(Me)
 
             ' Title is used as a format string with the application title in place of its
             ' first placeholder; a second format would find no placeholder left.
@@ -224,10 +224,10 @@ Partial Public Class AdministratorForm
     ''' present when this runs are covered, and a second call would add a second handler to
     ''' each.
     ''' </summary>
-    Private Sub AssignKeyPressEventHandler(ByVal control As Control)
+    Private Sub AssignKeyDownEventHandler(ByVal control As Control)
         For Each childControl As Control In control.Controls
             AddHandler childControl.KeyDown, New KeyEventHandler(AddressOf HandleKeyDown)
-            AssignKeyPressEventHandler(childControl)
+            AssignKeyDownEventHandler(childControl)
         Next
     End Sub
 
