@@ -61,7 +61,7 @@ Public Class TelvoRiaMenu
             Canvas.Opacity = 0.0
 
             ' Initialize the menu items.
-            Dim studentI = Integer.Parse(_studentId)
+            Dim studentNumber = Integer.Parse(_studentId)
             ' Sorting by Id descending and then taking the first element yields the open record
             ' with the highest Id, the one the exit handlers write to; with no open record the
             ' result is Nothing.
@@ -246,7 +246,7 @@ Public Class TelvoRiaMenu
             ' Produces yyyy/MM/dd HH:mm:ss; for example month 3 and minute 7 become "03" and "07".
             ' TestCompleted looks for the slashes, so this format and that check must change
             ' together.
-            Dim name = String.Format("{0}/{1}/{2} {3}:{4}:{5}",
+            Dim timestamp = String.Format("{0}/{1}/{2} {3}:{4}:{5}",
                                       DateTime.Now.Year.ToString("D2"),
                                       DateTime.Now.Month.ToString("D2"),
                                       DateTime.Now.Day.ToString("D2"),
@@ -256,7 +256,7 @@ Public Class TelvoRiaMenu
             ' The record updated here is the open one with the highest Id. Data is saved before
             ' the result row is added, and each has its own SaveChanges, so a failing second save
             ' leaves the timestamp stored without a result.
-            test.Data = Global.SetPipeSeparatedValue(test.Data, "WordRecall", name)
+            test.Data = Global.SetPipeSeparatedValue(test.Data, "WordRecall", timestamp)
             _dataContext.SaveChanges()
 
             ' Assign the results to the test.
@@ -314,7 +314,7 @@ Public Class TelvoRiaMenu
                         Order By t.Id Descending
                         Take 1 Select t).SingleOrDefault
 
-            Dim name = String.Format("{0}/{1}/{2} {3}:{4}:{5}",
+            Dim timestamp = String.Format("{0}/{1}/{2} {3}:{4}:{5}",
                                       DateTime.Now.Year.ToString("D2"),
                                       DateTime.Now.Month.ToString("D2"),
                                       DateTime.Now.Day.ToString("D2"),
@@ -323,7 +323,7 @@ Public Class TelvoRiaMenu
                                       DateTime.Now.Second.ToString("D2"))
             ' The record updated here is the open one with the highest Id. Data and the result row
             ' are saved separately, in that order.
-            test.Data = Global.SetPipeSeparatedValue(test.Data, "PatternRecall", name)
+            test.Data = Global.SetPipeSeparatedValue(test.Data, "PatternRecall", timestamp)
             _dataContext.SaveChanges()
 
             ' Assign the results to the test.
@@ -379,7 +379,7 @@ Public Class TelvoRiaMenu
                         Order By t.Id Descending
                         Take 1 Select t).SingleOrDefault
 
-            Dim name = String.Format("{0}/{1}/{2} {3}:{4}:{5}",
+            Dim timestamp = String.Format("{0}/{1}/{2} {3}:{4}:{5}",
                                       DateTime.Now.Year.ToString("D2"),
                                       DateTime.Now.Month.ToString("D2"),
                                       DateTime.Now.Day.ToString("D2"),
@@ -388,7 +388,7 @@ Public Class TelvoRiaMenu
                                       DateTime.Now.Second.ToString("D2"))
             ' The record updated here is the open one with the highest Id. Data and the result row
             ' are saved separately, in that order.
-            test.Data = Global.SetPipeSeparatedValue(test.Data, "CountingRecall", name)
+            test.Data = Global.SetPipeSeparatedValue(test.Data, "CountingRecall", timestamp)
             _dataContext.SaveChanges()
 
             ' Assign the results to the test.
