@@ -70,7 +70,7 @@ Public Class TelvoRiaMenu
                             (t.Name = "Belrirel Recall") AndAlso
                             (t.CompletionState = "Not Completed"))
                         Order By t.Id Descending
-                        Select t).ToList().Select(Function(t) t).FirstOrDefault
+                        Select t).ToList().FirstOrDefault
             ' Each value follows one pattern: empty means not yet taken, "Excluded" or "Abandoned"
             ' hides the item, and anything else is a completion timestamp that shows the item as
             ' done and disabled.
@@ -462,20 +462,19 @@ Public Class TelvoRiaMenu
             Dim testItems = New List(Of String)
 
             Dim resources = (From resource In _dataContext.Resources
-                             Where resource.Name = "TelvoRia.CountingRecall")
-            Dim resourcez = resources.ToList()
+                             Where resource.Name = "TelvoRia.CountingRecall").ToList()
 
             ' With no matching resource the counting test starts with an empty item list.
-            If resourcez.Count > 0 Then
+            If resources.Count > 0 Then
 
-                Dim resourceItem = resourcez.Item(0).Data
+                Dim resourceItem = resources.Item(0).Data
 
                 ' Each '|'-separated piece of the resource's Data becomes one test item, so
                 ' "a|b|c" gives three items; an empty Data gives one empty item, not an empty
                 ' list.
                 For i As Integer = 0 To resourceItem.Split("|").ToList.Count - 1
 
-                    testItems.Add(resourceItem.Split("|").ToList(i).ToString)
+                    testItems.Add(resourceItem.Split("|").ToList(i))
 
                 Next i
 
@@ -514,7 +513,7 @@ Public Class TelvoRiaMenu
 
             For i As Integer = 0 To resourceItem.Split("|").ToList.Count - 1
 
-                testItems.Add(resourceItem.Split("|").ToList(i).ToString)
+                testItems.Add(resourceItem.Split("|").ToList(i))
 
             Next i
 
@@ -552,7 +551,7 @@ Public Class TelvoRiaMenu
 
             For i As Integer = 0 To resourceItem.Split("|").ToList.Count - 1
 
-                testItems.Add(resourceItem.Split("|").ToList(i).ToString)
+                testItems.Add(resourceItem.Split("|").ToList(i))
 
             Next i
 
