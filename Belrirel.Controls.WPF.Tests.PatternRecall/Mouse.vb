@@ -54,8 +54,7 @@ Public Class Mouse
    End Sub
 
    Public Shared Sub MoveCursor(ByVal parent As System.Windows.Controls.Panel, ByVal startPoint As Point, ByVal endPoint As Point)
-       Dim c As WpfScriptedAnimation
-       Dim t As WpfScriptedAnimation
+       Dim animation As WpfScriptedAnimation
 
        ' Both points are rounded, so they are written without a decimal separator, which would be a
        ' comma in some cultures and shift the script's arguments. Math.Round rounds halves to even,
@@ -65,8 +64,8 @@ Public Class Mouse
        endPoint.X = Math.Round(endPoint.X)
        endPoint.Y = Math.Round(endPoint.Y)
 
-       c = New WpfScriptedAnimation(parent)
-       c.Clear()
+       animation = New WpfScriptedAnimation(parent)
+       animation.Clear()
 
        ' A previous cursor image and its registered name are removed first so the new image can
        ' reuse the name "MyCursor". The empty Catch covers the case where none exists yet.
@@ -77,13 +76,12 @@ Public Class Mouse
        Catch
        End Try
 
-       t = c
        ' At 0 s create the 13x20 cursor image at the start point. At 1 s start moving it to the
        ' end point over 00:00:02:000.
-       t.Script = "00:00:00:0 CreateImage(MyCursor,/Belrirel.Controls.WPF.Tests.CountingRecall;component/Resources/CountingRecall/Graphics/ArrowCursor.png," & _
+       animation.Script = "00:00:00:0 CreateImage(MyCursor,/Belrirel.Controls.WPF.Tests.CountingRecall;component/Resources/CountingRecall/Graphics/ArrowCursor.png," & _
                    startPoint.X.ToString & "," & startPoint.Y.ToString & ",13,20,100)|" & _
                    "00:00:01:0 MyCursor>MoveTo(" & endPoint.X.ToString & "," & endPoint.Y.ToString & ",00:00:02:000)"
-       c.Begin()
+       animation.Begin()
    End Sub
 
    ''' <summary>
