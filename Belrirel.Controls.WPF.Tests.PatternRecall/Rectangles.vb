@@ -12,7 +12,7 @@ Public Class Rectangles
     ''' <summary>
     ''' IncrementItemCount never takes the count past this.
     ''' </summary>
-    Private Const MaxGoes As Integer = 12		' R20009...there are 12 goes!
+    Private Const MaxGoes As Integer = 12		' there are 12 goes!
     Private ReadOnly _requestedTiles As Byte()
     Private ReadOnly _chosenTiles As Byte()
     Private _itemCount As Integer
@@ -35,7 +35,6 @@ Public Class Rectangles
         ' The default is one of the three values the ItemType setter accepts.
         _itemType = "K"c
         _timeTaken = 0
-        ' R90085
         count = 0
         ' Writes indexes 0 to 23. Index 24 keeps the zero a new Byte array starts with.
         Do While count <= 23
