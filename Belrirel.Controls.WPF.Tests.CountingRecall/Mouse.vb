@@ -125,8 +125,8 @@ Public Class Mouse
             Dim child As DependencyObject = VisualTreeHelper.GetChild(parent, i)
 
             ' If the child is not of the request child type child 
-            Dim childType As T = TryCast(child, T)
-            If childType Is Nothing Then
+            Dim typedChild As T = TryCast(child, T)
+            If typedChild Is Nothing Then
                 ' recursively drill down the tree 
                 foundChild = FindChild(Of T)(child, childName)
 
