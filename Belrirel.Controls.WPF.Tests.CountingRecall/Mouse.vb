@@ -22,8 +22,7 @@ Public Class Mouse
 
         ' Get the screen that the window is currently on
 
-        Dim winHandle As IntPtr = New WindowInteropHelper(window).Handle
-        Return Forms.Screen.FromHandle(winHandle)
+        Return Forms.Screen.FromHandle(New WindowInteropHelper(window).Handle)
 
     End Function
 
@@ -39,7 +38,7 @@ Public Class Mouse
 
         ' Place targetWindow at the bottom left corner of the screen sourceWindow is the most on
         Dim workingArea As System.Drawing.Rectangle = GetScreen(sourceWindow).WorkingArea
-        Dim bottomLeft As Point = RealPixelsToWpf(sourceWindow, New Point(CDbl(workingArea.Left), CDbl(workingArea.Bottom)))
+        Dim bottomLeft As Point = RealPixelsToWpf(sourceWindow, New Point(workingArea.Left, workingArea.Bottom))
         targetWindow.Left = bottomLeft.X
         ' The top edge is found by subtracting ActualHeight, which is 0 until the target
         ' window has been laid out.
