@@ -137,8 +137,8 @@ Public Class TelvoRiaMenu
             End If
 
         Catch ex As Exception
-            Dim eh As New Libraries.Logging.ExceptionHandler
-            eh.HandleError(ex)
+            Dim exceptionHandler As New Libraries.Logging.ExceptionHandler
+            exceptionHandler.HandleError(ex)
         End Try
 
     End Sub
@@ -174,8 +174,8 @@ Public Class TelvoRiaMenu
             Canvas.FadeIn(New TimeSpan(0, 0, 0, 0), New TimeSpan(0, 0, 0, 1))
 
         Catch ex As Exception
-            Dim eh As New Libraries.Logging.ExceptionHandler
-            eh.HandleError(ex)
+            Dim exceptionHandler As New Libraries.Logging.ExceptionHandler
+            exceptionHandler.HandleError(ex)
         End Try
     End Sub
 
@@ -491,8 +491,8 @@ Public Class TelvoRiaMenu
             _countingRecallTest.Show()
 
         Catch ex As Exception
-            Dim eh As New Libraries.Logging.ExceptionHandler
-            eh.HandleError(ex)
+            Dim exceptionHandler As New Libraries.Logging.ExceptionHandler
+            exceptionHandler.HandleError(ex)
         End Try
 
     End Sub
@@ -526,8 +526,8 @@ Public Class TelvoRiaMenu
             _patternRecallTest.Show()
 
         Catch ex As Exception
-            Dim eh As New Libraries.Logging.ExceptionHandler
-            eh.HandleError(ex)
+            Dim exceptionHandler As New Libraries.Logging.ExceptionHandler
+            exceptionHandler.HandleError(ex)
             ' The test did not start, e.g. for want of its items, so the menu is usable again.
             PatternRecallMenuItem.Enable = True
             EnableMenus()
@@ -564,8 +564,8 @@ Public Class TelvoRiaMenu
             _wordRecallTest.Show()
 
         Catch ex As Exception
-            Dim eh As New Libraries.Logging.ExceptionHandler
-            eh.HandleError(ex)
+            Dim exceptionHandler As New Libraries.Logging.ExceptionHandler
+            exceptionHandler.HandleError(ex)
             ' The test did not start, e.g. for want of its items, so the menu is usable again.
             WordRecallMenuItem.Enable = True
             EnableMenus()
