@@ -741,9 +741,9 @@ Public Class WpfScriptedAnimation
     Private Sub RaiseTimedEventCompleted(sender As Object, e As EventArgs)
         Try
             'cast sender object to a DispatcherTimer
-            Dim dt As DispatcherTimer = DirectCast(sender, DispatcherTimer)
+            Dim timer As DispatcherTimer = DirectCast(sender, DispatcherTimer)
             'unhook event
-            RemoveHandler dt.Tick, AddressOf RaiseTimedEventCompleted
+            RemoveHandler timer.Tick, AddressOf RaiseTimedEventCompleted
             'select type of scripted item
             Select Case DirectCast(sender, DispatcherTimer).Tag.GetType()
                 Case GetType(ScriptedCommand)
