@@ -715,7 +715,7 @@ Public Class WpfScriptedAnimation
         'now that the animation has been removed, we can change the value of opacity
         fadeFrameworkElement.Opacity = opacity
         'raise event
-        RaiseEvent FadeCompleted(DirectCast(Storyboard.GetTarget(TryCast(sender, AnimationClock).Timeline), FrameworkElement).Name)
+        RaiseEvent FadeCompleted(fadeFrameworkElement.Name)
     End Sub
 
     Private Sub RaiseStoryboardCompleted(sender As Object, e As EventArgs)
@@ -745,9 +745,9 @@ Public Class WpfScriptedAnimation
             'unhook event
             RemoveHandler timer.Tick, AddressOf RaiseTimedEventCompleted
             'select type of scripted item
-            Select Case DirectCast(sender, DispatcherTimer).Tag.GetType()
+            Select Case timer.Tag.GetType()
                 Case GetType(ScriptedCommand)
-                    Dim timedCommand As ScriptedCommand = DirectCast(DirectCast(sender, DispatcherTimer).Tag, ScriptedCommand)
+                    Dim timedCommand As ScriptedCommand = DirectCast(timer.Tag, ScriptedCommand)
                     'parse scripted command
                     Select Case timedCommand.Command.ToUpper
                         Case "CREATEIMAGE"
@@ -772,7 +772,7 @@ Public Class WpfScriptedAnimation
                 Case GetType(String)
                     'string
                     'send notify event
-                    RaiseEvent TimedEventCompleted(DirectCast(sender, DispatcherTimer).Tag.ToString())
+                    RaiseEvent TimedEventCompleted(timer.Tag.ToString())
             End Select
         Catch ex As Exception
         Finally
