@@ -327,7 +327,6 @@ Public Class WpfScriptedAnimation
         ' timeline names stay unique across calls and after Clear.
         Static id As Integer = 0
         mediaElement = New MediaElement()
-        mediaTimeline = New MediaTimeline()
         AddHandler mediaElement.MediaEnded, AddressOf RaiseMediaElementEnded
         mediaElement.Name = String.Format("mediaElement_{0}", id)
         'fix timeout issue when playing audio
