@@ -535,10 +535,8 @@ Public Class WpfScriptedAnimation
         ' Times read "hours:minutes:seconds:milliseconds"; any other number of parts gives zero,
         ' so "0:0:5" starts immediately.
         If time.Split(":"c).Count() = 4 Then
-            'create empty parameter list
-            Dim parameters As New List(Of String)()
             'parse parameters
-            parameters = (time.Split(":"c).ToList())
+            Dim parameters As List(Of String) = time.Split(":"c).ToList()
             'create time
             Try
                 ' TimeSpan normalises large parts, e.g. "0:0:90:0" is 1 minute 30 seconds and
