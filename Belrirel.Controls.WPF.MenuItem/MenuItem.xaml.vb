@@ -168,11 +168,11 @@ Partial Public Class MenuItem
             Return titleFontTemp
         End Get
         Set(ByVal value As Font)
-            HyperlinkTextBlock.FontFamily = CType(value.FontFamily, FontFamily)
+            HyperlinkTextBlock.FontFamily = value.FontFamily
             HyperlinkTextBlock.FontSize = value.FontSize
-            HyperlinkTextBlock.FontStretch = CType(value.FontStretch, FontStretch)
-            HyperlinkTextBlock.FontStyle = CType(value.FontStyle, FontStyle)
-            HyperlinkTextBlock.FontWeight = CType(value.FontWeight, FontWeight)
+            HyperlinkTextBlock.FontStretch = value.FontStretch
+            HyperlinkTextBlock.FontStyle = value.FontStyle
+            HyperlinkTextBlock.FontWeight = value.FontWeight
 
             OnPropertyChanged(New PropertyChangedEventArgs("TitleFont"))
         End Set
@@ -183,7 +183,7 @@ Partial Public Class MenuItem
             Return CType(HyperlinkTextBlock.Foreground, SolidColorBrush)
         End Get
         Set(ByVal value As SolidColorBrush)
-            HyperlinkTextBlock.Foreground = CType(value, SolidColorBrush)
+            HyperlinkTextBlock.Foreground = value
 
             OnPropertyChanged(New PropertyChangedEventArgs("TitleForeground"))
         End Set
@@ -215,11 +215,11 @@ Partial Public Class MenuItem
             Return descriptionFontTemp
         End Get
         Set(ByVal value As Font)
-            DescriptionTextBlock.FontFamily = CType(value.FontFamily, FontFamily)
+            DescriptionTextBlock.FontFamily = value.FontFamily
             DescriptionTextBlock.FontSize = value.FontSize
-            DescriptionTextBlock.FontStretch = CType(value.FontStretch, FontStretch)
-            DescriptionTextBlock.FontStyle = CType(value.FontStyle, FontStyle)
-            DescriptionTextBlock.FontWeight = CType(value.FontWeight, FontWeight)
+            DescriptionTextBlock.FontStretch = value.FontStretch
+            DescriptionTextBlock.FontStyle = value.FontStyle
+            DescriptionTextBlock.FontWeight = value.FontWeight
 
             OnPropertyChanged(New PropertyChangedEventArgs("DescriptionFont"))
         End Set
@@ -230,7 +230,7 @@ Partial Public Class MenuItem
             Return CType(DescriptionTextBlock.Foreground, SolidColorBrush)
         End Get
         Set(ByVal value As SolidColorBrush)
-            DescriptionTextBlock.Foreground = CType(value, SolidColorBrush)
+            DescriptionTextBlock.Foreground = value
 
             OnPropertyChanged(New PropertyChangedEventArgs("DescriptionForeground"))
         End Set
