@@ -232,8 +232,6 @@ Partial Public Class MenuItem2
         Set(ByVal value As TestStatusImage)
             _testStatusImage = value
             Dim _bitMapImage As BitmapImage
-            Dim _image As New Image
-            _image.Width = 45
 
             _bitMapImage = New BitmapImage()
             _bitMapImage.BeginInit()
@@ -252,8 +250,7 @@ Partial Public Class MenuItem2
             ' before EndInit to take effect.
             _bitMapImage.DecodePixelWidth = 45
             _bitMapImage.EndInit()
-            _image.Source = _bitMapImage
-            RightImage.Source = _image.Source
+            RightImage.Source = _bitMapImage
             OnPropertyChanged(New System.ComponentModel.PropertyChangedEventArgs("RightImageSource"))
         End Set
     End Property
