@@ -161,10 +161,10 @@ Friend Module NormativeResults
                 ' empty.
                 Dim med As Double = Double.Parse(wordRecallConfidenceBandResource.ElementAt(0).Value)
                 ' Get raw data and convert it to double.
-                Dim rsd As Double = Double.Parse(_wordRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim standardScore As Double = Double.Parse(_wordRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
                 ' Get confidence band.
-                Dim lowerBandLimit As String = IIf((rsd - med) < 0, 0, rsd - med)
-                Dim upperBandLimit As String = rsd + med
+                Dim lowerBandLimit As String = IIf((standardScore - med) < 0, 0, standardScore - med)
+                Dim upperBandLimit As String = standardScore + med
                 ' Whole-number inputs give text like "89-101". A fractional half-width carries its
                 ' decimals into both ends of the band.
                 _wordRecallConfidenceBand = lowerBandLimit & "-" & upperBandLimit
@@ -208,125 +208,125 @@ Friend Module NormativeResults
 
                 ' Integer.Parse accepts only whole numbers. A score such as "98.5" throws and
                 ' leaves the centile empty. ">139" parses as 139 and gives 99.
-                Dim rsd As Integer = Integer.Parse(_wordRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim standardScore As Integer = Integer.Parse(_wordRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
 
-                If rsd < 65 Then
+                If standardScore < 65 Then
                     _wordRecallCentileScore = 1
-                ElseIf rsd >= 65 AndAlso rsd <= 69 Then
+                ElseIf standardScore >= 65 AndAlso standardScore <= 69 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "60")
-                ElseIf rsd >= 70 AndAlso rsd <= 71 Then
+                ElseIf standardScore >= 70 AndAlso standardScore <= 71 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "70")
-                ElseIf rsd >= 72 AndAlso rsd <= 73 Then
+                ElseIf standardScore >= 72 AndAlso standardScore <= 73 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "72")
-                ElseIf rsd = 74 Then
+                ElseIf standardScore = 74 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "74")
-                ElseIf rsd >= 75 AndAlso rsd <= 76 Then
+                ElseIf standardScore >= 75 AndAlso standardScore <= 76 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "75")
-                ElseIf rsd = 77 Then
+                ElseIf standardScore = 77 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "77")
-                ElseIf rsd = 78 Then
+                ElseIf standardScore = 78 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "78")
-                ElseIf rsd = 79 Then
+                ElseIf standardScore = 79 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "79")
-                ElseIf rsd = 80 Then
+                ElseIf standardScore = 80 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "80")
-                ElseIf rsd = 81 Then
+                ElseIf standardScore = 81 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "81")
-                ElseIf rsd = 82 Then
+                ElseIf standardScore = 82 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "82")
-                ElseIf rsd = 83 Then
+                ElseIf standardScore = 83 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "83")
-                ElseIf rsd = 84 Then
+                ElseIf standardScore = 84 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "84")
-                ElseIf rsd = 85 Then
+                ElseIf standardScore = 85 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "85")
-                ElseIf rsd = 86 Then
+                ElseIf standardScore = 86 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "86")
-                ElseIf rsd = 87 Then
+                ElseIf standardScore = 87 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "87")
-                ElseIf rsd = 88 Then
+                ElseIf standardScore = 88 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "88")
-                ElseIf rsd = 89 Then
+                ElseIf standardScore = 89 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "89")
-                ElseIf rsd = 90 Then
+                ElseIf standardScore = 90 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "90")
-                ElseIf rsd = 91 Then
+                ElseIf standardScore = 91 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "91")
-                ElseIf rsd = 92 Then
+                ElseIf standardScore = 92 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "92")
-                ElseIf rsd = 93 Then
+                ElseIf standardScore = 93 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "93")
-                ElseIf rsd = 94 Then
+                ElseIf standardScore = 94 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "94")
-                ElseIf rsd = 95 Then
+                ElseIf standardScore = 95 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "95")
-                ElseIf rsd = 96 Then
+                ElseIf standardScore = 96 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "96")
-                ElseIf rsd = 97 Then
+                ElseIf standardScore = 97 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "97")
-                ElseIf rsd = 98 Then
+                ElseIf standardScore = 98 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "98")
-                ElseIf rsd = 99 Then
+                ElseIf standardScore = 99 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "99")
-                ElseIf rsd = 100 Then
+                ElseIf standardScore = 100 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "100")
-                ElseIf rsd = 101 Then
+                ElseIf standardScore = 101 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "101")
-                ElseIf rsd = 102 Then
+                ElseIf standardScore = 102 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "102")
-                ElseIf rsd = 103 Then
+                ElseIf standardScore = 103 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "103")
-                ElseIf rsd = 104 Then
+                ElseIf standardScore = 104 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "104")
-                ElseIf rsd = 105 Then
+                ElseIf standardScore = 105 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "105")
-                ElseIf rsd = 106 Then
+                ElseIf standardScore = 106 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "106")
-                ElseIf rsd = 107 Then
+                ElseIf standardScore = 107 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "107")
-                ElseIf rsd = 108 Then
+                ElseIf standardScore = 108 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "108")
-                ElseIf rsd = 109 Then
+                ElseIf standardScore = 109 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "109")
-                ElseIf rsd = 110 Then
+                ElseIf standardScore = 110 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "110")
-                ElseIf rsd = 111 Then
+                ElseIf standardScore = 111 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "111")
-                ElseIf rsd = 112 Then
+                ElseIf standardScore = 112 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "112")
-                ElseIf rsd = 113 Then
+                ElseIf standardScore = 113 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "113")
-                ElseIf rsd = 114 Then
+                ElseIf standardScore = 114 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "114")
-                ElseIf rsd = 115 Then
+                ElseIf standardScore = 115 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "115")
-                ElseIf rsd = 116 Then
+                ElseIf standardScore = 116 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "116")
-                ElseIf rsd = 117 Then
+                ElseIf standardScore = 117 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "117")
-                ElseIf rsd = 118 Then
+                ElseIf standardScore = 118 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "118")
-                ElseIf rsd = 119 Then
+                ElseIf standardScore = 119 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "119")
-                ElseIf rsd = 120 Then
+                ElseIf standardScore = 120 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "120")
-                ElseIf rsd = 121 Then
+                ElseIf standardScore = 121 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "121")
-                ElseIf rsd >= 122 AndAlso rsd <= 123 Then
+                ElseIf standardScore >= 122 AndAlso standardScore <= 123 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "122")
-                ElseIf rsd = 124 Then
+                ElseIf standardScore = 124 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "124")
-                ElseIf rsd = 125 Then
+                ElseIf standardScore = 125 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "125")
-                ElseIf rsd >= 126 AndAlso rsd <= 127 Then
+                ElseIf standardScore >= 126 AndAlso standardScore <= 127 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "126")
-                ElseIf rsd >= 128 AndAlso rsd <= 130 Then
+                ElseIf standardScore >= 128 AndAlso standardScore <= 130 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "128")
-                ElseIf rsd >= 131 AndAlso rsd <= 134 Then
+                ElseIf standardScore >= 131 AndAlso standardScore <= 134 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "131")
-                ElseIf rsd = 135 Then
+                ElseIf standardScore = 135 Then
                     _wordRecallCentileScore = GetPipeSeparatedValue(_wordRecallCentileScore, "135")
-                ElseIf rsd > 135 Then
+                ElseIf standardScore > 135 Then
                     _wordRecallCentileScore = 99
                 End If
 
@@ -576,10 +576,10 @@ Friend Module NormativeResults
             If patternRecallConfidenceBandResource.Count > 0 Then
                 Dim med As Double = Double.Parse(patternRecallConfidenceBandResource.ElementAt(0).Value)
                 ' Get raw data and convert it to double.
-                Dim rsd As Double = Double.Parse(_patternRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim standardScore As Double = Double.Parse(_patternRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
                 ' Get confidence band.
-                Dim lowerBandLimit As String = IIf((rsd - med) < 0, 0, rsd - med)
-                Dim upperBandLimit As String = rsd + med
+                Dim lowerBandLimit As String = IIf((standardScore - med) < 0, 0, standardScore - med)
+                Dim upperBandLimit As String = standardScore + med
                 _patternRecallConfidenceBand = lowerBandLimit & "-" & upperBandLimit
 
             Else
@@ -609,125 +609,125 @@ Friend Module NormativeResults
 
                 _patternRecallCentileScore = patternRecallCentileResults.Last.Data
 
-                Dim rsd As Integer = Integer.Parse(_patternRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim standardScore As Integer = Integer.Parse(_patternRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
 
-                If rsd < 65 Then
+                If standardScore < 65 Then
                     _patternRecallCentileScore = 1
-                ElseIf rsd >= 65 AndAlso rsd <= 69 Then
+                ElseIf standardScore >= 65 AndAlso standardScore <= 69 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "60")
-                ElseIf rsd >= 70 AndAlso rsd <= 71 Then
+                ElseIf standardScore >= 70 AndAlso standardScore <= 71 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "70")
-                ElseIf rsd >= 72 AndAlso rsd <= 73 Then
+                ElseIf standardScore >= 72 AndAlso standardScore <= 73 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "72")
-                ElseIf rsd = 74 Then
+                ElseIf standardScore = 74 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "74")
-                ElseIf rsd >= 75 AndAlso rsd <= 76 Then
+                ElseIf standardScore >= 75 AndAlso standardScore <= 76 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "75")
-                ElseIf rsd = 77 Then
+                ElseIf standardScore = 77 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "77")
-                ElseIf rsd = 78 Then
+                ElseIf standardScore = 78 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "78")
-                ElseIf rsd = 79 Then
+                ElseIf standardScore = 79 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "79")
-                ElseIf rsd = 80 Then
+                ElseIf standardScore = 80 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "80")
-                ElseIf rsd = 81 Then
+                ElseIf standardScore = 81 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "81")
-                ElseIf rsd = 82 Then
+                ElseIf standardScore = 82 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "82")
-                ElseIf rsd = 83 Then
+                ElseIf standardScore = 83 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "83")
-                ElseIf rsd = 84 Then
+                ElseIf standardScore = 84 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "84")
-                ElseIf rsd = 85 Then
+                ElseIf standardScore = 85 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "85")
-                ElseIf rsd = 86 Then
+                ElseIf standardScore = 86 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "86")
-                ElseIf rsd = 87 Then
+                ElseIf standardScore = 87 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "87")
-                ElseIf rsd = 88 Then
+                ElseIf standardScore = 88 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "88")
-                ElseIf rsd = 89 Then
+                ElseIf standardScore = 89 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "89")
-                ElseIf rsd = 90 Then
+                ElseIf standardScore = 90 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "90")
-                ElseIf rsd = 91 Then
+                ElseIf standardScore = 91 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "91")
-                ElseIf rsd = 92 Then
+                ElseIf standardScore = 92 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "92")
-                ElseIf rsd = 93 Then
+                ElseIf standardScore = 93 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "93")
-                ElseIf rsd = 94 Then
+                ElseIf standardScore = 94 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "94")
-                ElseIf rsd = 95 Then
+                ElseIf standardScore = 95 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "95")
-                ElseIf rsd = 96 Then
+                ElseIf standardScore = 96 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "96")
-                ElseIf rsd = 97 Then
+                ElseIf standardScore = 97 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "97")
-                ElseIf rsd = 98 Then
+                ElseIf standardScore = 98 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "98")
-                ElseIf rsd = 99 Then
+                ElseIf standardScore = 99 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "99")
-                ElseIf rsd = 100 Then
+                ElseIf standardScore = 100 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "100")
-                ElseIf rsd = 101 Then
+                ElseIf standardScore = 101 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "101")
-                ElseIf rsd = 102 Then
+                ElseIf standardScore = 102 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "102")
-                ElseIf rsd = 103 Then
+                ElseIf standardScore = 103 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "103")
-                ElseIf rsd = 104 Then
+                ElseIf standardScore = 104 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "104")
-                ElseIf rsd = 105 Then
+                ElseIf standardScore = 105 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "105")
-                ElseIf rsd = 106 Then
+                ElseIf standardScore = 106 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "106")
-                ElseIf rsd = 107 Then
+                ElseIf standardScore = 107 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "107")
-                ElseIf rsd = 108 Then
+                ElseIf standardScore = 108 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "108")
-                ElseIf rsd = 109 Then
+                ElseIf standardScore = 109 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "109")
-                ElseIf rsd = 110 Then
+                ElseIf standardScore = 110 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "110")
-                ElseIf rsd = 111 Then
+                ElseIf standardScore = 111 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "111")
-                ElseIf rsd = 112 Then
+                ElseIf standardScore = 112 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "112")
-                ElseIf rsd = 113 Then
+                ElseIf standardScore = 113 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "113")
-                ElseIf rsd = 114 Then
+                ElseIf standardScore = 114 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "114")
-                ElseIf rsd = 115 Then
+                ElseIf standardScore = 115 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "115")
-                ElseIf rsd = 116 Then
+                ElseIf standardScore = 116 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "116")
-                ElseIf rsd = 117 Then
+                ElseIf standardScore = 117 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "117")
-                ElseIf rsd = 118 Then
+                ElseIf standardScore = 118 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "118")
-                ElseIf rsd = 119 Then
+                ElseIf standardScore = 119 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "119")
-                ElseIf rsd = 120 Then
+                ElseIf standardScore = 120 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "120")
-                ElseIf rsd = 121 Then
+                ElseIf standardScore = 121 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "121")
-                ElseIf rsd >= 122 AndAlso rsd <= 123 Then
+                ElseIf standardScore >= 122 AndAlso standardScore <= 123 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "122")
-                ElseIf rsd = 124 Then
+                ElseIf standardScore = 124 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "124")
-                ElseIf rsd = 125 Then
+                ElseIf standardScore = 125 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "125")
-                ElseIf rsd >= 126 AndAlso rsd <= 127 Then
+                ElseIf standardScore >= 126 AndAlso standardScore <= 127 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "126")
-                ElseIf rsd >= 128 AndAlso rsd <= 130 Then
+                ElseIf standardScore >= 128 AndAlso standardScore <= 130 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "128")
-                ElseIf rsd >= 131 AndAlso rsd <= 134 Then
+                ElseIf standardScore >= 131 AndAlso standardScore <= 134 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "131")
-                ElseIf rsd = 135 Then
+                ElseIf standardScore = 135 Then
                     _patternRecallCentileScore = GetPipeSeparatedValue(_patternRecallCentileScore, "135")
-                ElseIf rsd > 135 Then
+                ElseIf standardScore > 135 Then
                     _patternRecallCentileScore = 99
                 End If
 
@@ -966,10 +966,10 @@ Friend Module NormativeResults
             If countingRecallConfidenceBandResource.Count > 0 Then
                 Dim med As Double = Double.Parse(countingRecallConfidenceBandResource.ElementAt(0).Value)
                 ' Get raw data and convert it to double.
-                Dim rsd As Double = Double.Parse(_countingRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim standardScore As Double = Double.Parse(_countingRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
                 ' Get confidence band.
-                Dim lowerBandLimit As String = IIf((rsd - med) < 0, 0, rsd - med)
-                Dim upperBandLimit As String = rsd + med
+                Dim lowerBandLimit As String = IIf((standardScore - med) < 0, 0, standardScore - med)
+                Dim upperBandLimit As String = standardScore + med
                 _countingRecallConfidenceBand = lowerBandLimit & "-" & upperBandLimit
 
             Else
@@ -999,125 +999,125 @@ Friend Module NormativeResults
 
                 _countingRecallCentileScore = countingRecallCentileResults.Last.Data
 
-                Dim rsd As Integer = Integer.Parse(_countingRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim standardScore As Integer = Integer.Parse(_countingRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
 
-                If rsd < 65 Then
+                If standardScore < 65 Then
                     _countingRecallCentileScore = 1
-                ElseIf rsd >= 65 AndAlso rsd <= 69 Then
+                ElseIf standardScore >= 65 AndAlso standardScore <= 69 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "60")
-                ElseIf rsd >= 70 AndAlso rsd <= 71 Then
+                ElseIf standardScore >= 70 AndAlso standardScore <= 71 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "70")
-                ElseIf rsd >= 72 AndAlso rsd <= 73 Then
+                ElseIf standardScore >= 72 AndAlso standardScore <= 73 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "72")
-                ElseIf rsd = 74 Then
+                ElseIf standardScore = 74 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "74")
-                ElseIf rsd >= 75 AndAlso rsd <= 76 Then
+                ElseIf standardScore >= 75 AndAlso standardScore <= 76 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "75")
-                ElseIf rsd = 77 Then
+                ElseIf standardScore = 77 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "77")
-                ElseIf rsd = 78 Then
+                ElseIf standardScore = 78 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "78")
-                ElseIf rsd = 79 Then
+                ElseIf standardScore = 79 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "79")
-                ElseIf rsd = 80 Then
+                ElseIf standardScore = 80 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "80")
-                ElseIf rsd = 81 Then
+                ElseIf standardScore = 81 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "81")
-                ElseIf rsd = 82 Then
+                ElseIf standardScore = 82 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "82")
-                ElseIf rsd = 83 Then
+                ElseIf standardScore = 83 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "83")
-                ElseIf rsd = 84 Then
+                ElseIf standardScore = 84 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "84")
-                ElseIf rsd = 85 Then
+                ElseIf standardScore = 85 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "85")
-                ElseIf rsd = 86 Then
+                ElseIf standardScore = 86 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "86")
-                ElseIf rsd = 87 Then
+                ElseIf standardScore = 87 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "87")
-                ElseIf rsd = 88 Then
+                ElseIf standardScore = 88 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "88")
-                ElseIf rsd = 89 Then
+                ElseIf standardScore = 89 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "89")
-                ElseIf rsd = 90 Then
+                ElseIf standardScore = 90 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "90")
-                ElseIf rsd = 91 Then
+                ElseIf standardScore = 91 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "91")
-                ElseIf rsd = 92 Then
+                ElseIf standardScore = 92 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "92")
-                ElseIf rsd = 93 Then
+                ElseIf standardScore = 93 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "93")
-                ElseIf rsd = 94 Then
+                ElseIf standardScore = 94 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "94")
-                ElseIf rsd = 95 Then
+                ElseIf standardScore = 95 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "95")
-                ElseIf rsd = 96 Then
+                ElseIf standardScore = 96 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "96")
-                ElseIf rsd = 97 Then
+                ElseIf standardScore = 97 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "97")
-                ElseIf rsd = 98 Then
+                ElseIf standardScore = 98 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "98")
-                ElseIf rsd = 99 Then
+                ElseIf standardScore = 99 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "99")
-                ElseIf rsd = 100 Then
+                ElseIf standardScore = 100 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "100")
-                ElseIf rsd = 101 Then
+                ElseIf standardScore = 101 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "101")
-                ElseIf rsd = 102 Then
+                ElseIf standardScore = 102 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "102")
-                ElseIf rsd = 103 Then
+                ElseIf standardScore = 103 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "103")
-                ElseIf rsd = 104 Then
+                ElseIf standardScore = 104 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "104")
-                ElseIf rsd = 105 Then
+                ElseIf standardScore = 105 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "105")
-                ElseIf rsd = 106 Then
+                ElseIf standardScore = 106 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "106")
-                ElseIf rsd = 107 Then
+                ElseIf standardScore = 107 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "107")
-                ElseIf rsd = 108 Then
+                ElseIf standardScore = 108 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "108")
-                ElseIf rsd = 109 Then
+                ElseIf standardScore = 109 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "109")
-                ElseIf rsd = 110 Then
+                ElseIf standardScore = 110 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "110")
-                ElseIf rsd = 111 Then
+                ElseIf standardScore = 111 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "111")
-                ElseIf rsd = 112 Then
+                ElseIf standardScore = 112 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "112")
-                ElseIf rsd = 113 Then
+                ElseIf standardScore = 113 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "113")
-                ElseIf rsd = 114 Then
+                ElseIf standardScore = 114 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "114")
-                ElseIf rsd = 115 Then
+                ElseIf standardScore = 115 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "115")
-                ElseIf rsd = 116 Then
+                ElseIf standardScore = 116 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "116")
-                ElseIf rsd = 117 Then
+                ElseIf standardScore = 117 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "117")
-                ElseIf rsd = 118 Then
+                ElseIf standardScore = 118 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "118")
-                ElseIf rsd = 119 Then
+                ElseIf standardScore = 119 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "119")
-                ElseIf rsd = 120 Then
+                ElseIf standardScore = 120 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "120")
-                ElseIf rsd = 121 Then
+                ElseIf standardScore = 121 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "121")
-                ElseIf rsd >= 122 AndAlso rsd <= 123 Then
+                ElseIf standardScore >= 122 AndAlso standardScore <= 123 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "122")
-                ElseIf rsd = 124 Then
+                ElseIf standardScore = 124 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "124")
-                ElseIf rsd = 125 Then
+                ElseIf standardScore = 125 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "125")
-                ElseIf rsd >= 126 AndAlso rsd <= 127 Then
+                ElseIf standardScore >= 126 AndAlso standardScore <= 127 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "126")
-                ElseIf rsd >= 128 AndAlso rsd <= 130 Then
+                ElseIf standardScore >= 128 AndAlso standardScore <= 130 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "128")
-                ElseIf rsd >= 131 AndAlso rsd <= 134 Then
+                ElseIf standardScore >= 131 AndAlso standardScore <= 134 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "131")
-                ElseIf rsd = 135 Then
+                ElseIf standardScore = 135 Then
                     _countingRecallCentileScore = GetPipeSeparatedValue(_countingRecallCentileScore, "135")
-                ElseIf rsd > 135 Then
+                ElseIf standardScore > 135 Then
                     _countingRecallCentileScore = 99
                 End If
 
@@ -1356,10 +1356,10 @@ Friend Module NormativeResults
             If workingMemoryCompositeConfidenceBandResource.Count > 0 Then
                 Dim med As Double = Double.Parse(workingMemoryCompositeConfidenceBandResource.First.Value)
                 ' Get raw data and convert it to double.
-                Dim rsd As Double = Double.Parse(_workingMemoryCompositeStandardScore.Replace("<", String.Empty).Replace(">", String.Empty))
+                Dim standardScore As Double = Double.Parse(_workingMemoryCompositeStandardScore.Replace("<", String.Empty).Replace(">", String.Empty))
                 ' Get confidence band.
-                Dim lowerBandLimit As String = IIf((rsd - med) < 0, 0, rsd - med)
-                Dim upperBandLimit As String = rsd + med
+                Dim lowerBandLimit As String = IIf((standardScore - med) < 0, 0, standardScore - med)
+                Dim upperBandLimit As String = standardScore + med
                 _workingMemoryCompositeConfidenceBand = lowerBandLimit & "-" & upperBandLimit
 
             Else
@@ -1389,125 +1389,125 @@ Friend Module NormativeResults
 
                 _workingMemoryCompositeCentileScore = workingMemoryCompositeCentileResults.Last.Data
 
-                Dim rsd As Integer = Integer.Parse(_workingMemoryCompositeStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim standardScore As Integer = Integer.Parse(_workingMemoryCompositeStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
 
-                If rsd < 65 Then
+                If standardScore < 65 Then
                     _workingMemoryCompositeCentileScore = 1
-                ElseIf rsd >= 65 AndAlso rsd <= 69 Then
+                ElseIf standardScore >= 65 AndAlso standardScore <= 69 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "60")
-                ElseIf rsd >= 70 AndAlso rsd <= 71 Then
+                ElseIf standardScore >= 70 AndAlso standardScore <= 71 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "70")
-                ElseIf rsd >= 72 AndAlso rsd <= 73 Then
+                ElseIf standardScore >= 72 AndAlso standardScore <= 73 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "72")
-                ElseIf rsd = 74 Then
+                ElseIf standardScore = 74 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "74")
-                ElseIf rsd >= 75 AndAlso rsd <= 76 Then
+                ElseIf standardScore >= 75 AndAlso standardScore <= 76 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "75")
-                ElseIf rsd = 77 Then
+                ElseIf standardScore = 77 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "77")
-                ElseIf rsd = 78 Then
+                ElseIf standardScore = 78 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "78")
-                ElseIf rsd = 79 Then
+                ElseIf standardScore = 79 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "79")
-                ElseIf rsd = 80 Then
+                ElseIf standardScore = 80 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "80")
-                ElseIf rsd = 81 Then
+                ElseIf standardScore = 81 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "81")
-                ElseIf rsd = 82 Then
+                ElseIf standardScore = 82 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "82")
-                ElseIf rsd = 83 Then
+                ElseIf standardScore = 83 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "83")
-                ElseIf rsd = 84 Then
+                ElseIf standardScore = 84 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "84")
-                ElseIf rsd = 85 Then
+                ElseIf standardScore = 85 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "85")
-                ElseIf rsd = 86 Then
+                ElseIf standardScore = 86 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "86")
-                ElseIf rsd = 87 Then
+                ElseIf standardScore = 87 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "87")
-                ElseIf rsd = 88 Then
+                ElseIf standardScore = 88 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "88")
-                ElseIf rsd = 89 Then
+                ElseIf standardScore = 89 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "89")
-                ElseIf rsd = 90 Then
+                ElseIf standardScore = 90 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "90")
-                ElseIf rsd = 91 Then
+                ElseIf standardScore = 91 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "91")
-                ElseIf rsd = 92 Then
+                ElseIf standardScore = 92 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "92")
-                ElseIf rsd = 93 Then
+                ElseIf standardScore = 93 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "93")
-                ElseIf rsd = 94 Then
+                ElseIf standardScore = 94 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "94")
-                ElseIf rsd = 95 Then
+                ElseIf standardScore = 95 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "95")
-                ElseIf rsd = 96 Then
+                ElseIf standardScore = 96 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "96")
-                ElseIf rsd = 97 Then
+                ElseIf standardScore = 97 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "97")
-                ElseIf rsd = 98 Then
+                ElseIf standardScore = 98 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "98")
-                ElseIf rsd = 99 Then
+                ElseIf standardScore = 99 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "99")
-                ElseIf rsd = 100 Then
+                ElseIf standardScore = 100 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "100")
-                ElseIf rsd = 101 Then
+                ElseIf standardScore = 101 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "101")
-                ElseIf rsd = 102 Then
+                ElseIf standardScore = 102 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "102")
-                ElseIf rsd = 103 Then
+                ElseIf standardScore = 103 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "103")
-                ElseIf rsd = 104 Then
+                ElseIf standardScore = 104 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "104")
-                ElseIf rsd = 105 Then
+                ElseIf standardScore = 105 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "105")
-                ElseIf rsd = 106 Then
+                ElseIf standardScore = 106 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "106")
-                ElseIf rsd = 107 Then
+                ElseIf standardScore = 107 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "107")
-                ElseIf rsd = 108 Then
+                ElseIf standardScore = 108 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "108")
-                ElseIf rsd = 109 Then
+                ElseIf standardScore = 109 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "109")
-                ElseIf rsd = 110 Then
+                ElseIf standardScore = 110 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "110")
-                ElseIf rsd = 111 Then
+                ElseIf standardScore = 111 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "111")
-                ElseIf rsd = 112 Then
+                ElseIf standardScore = 112 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "112")
-                ElseIf rsd = 113 Then
+                ElseIf standardScore = 113 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "113")
-                ElseIf rsd = 114 Then
+                ElseIf standardScore = 114 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "114")
-                ElseIf rsd = 115 Then
+                ElseIf standardScore = 115 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "115")
-                ElseIf rsd = 116 Then
+                ElseIf standardScore = 116 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "116")
-                ElseIf rsd = 117 Then
+                ElseIf standardScore = 117 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "117")
-                ElseIf rsd = 118 Then
+                ElseIf standardScore = 118 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "118")
-                ElseIf rsd = 119 Then
+                ElseIf standardScore = 119 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "119")
-                ElseIf rsd = 120 Then
+                ElseIf standardScore = 120 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "120")
-                ElseIf rsd = 121 Then
+                ElseIf standardScore = 121 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "121")
-                ElseIf rsd >= 122 AndAlso rsd <= 123 Then
+                ElseIf standardScore >= 122 AndAlso standardScore <= 123 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "122")
-                ElseIf rsd = 124 Then
+                ElseIf standardScore = 124 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "124")
-                ElseIf rsd = 125 Then
+                ElseIf standardScore = 125 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "125")
-                ElseIf rsd >= 126 AndAlso rsd <= 127 Then
+                ElseIf standardScore >= 126 AndAlso standardScore <= 127 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "126")
-                ElseIf rsd >= 128 AndAlso rsd <= 130 Then
+                ElseIf standardScore >= 128 AndAlso standardScore <= 130 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "128")
-                ElseIf rsd >= 131 AndAlso rsd <= 134 Then
+                ElseIf standardScore >= 131 AndAlso standardScore <= 134 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "131")
-                ElseIf rsd = 135 Then
+                ElseIf standardScore = 135 Then
                     _workingMemoryCompositeCentileScore = GetPipeSeparatedValue(_workingMemoryCompositeCentileScore, "135")
-                ElseIf rsd > 135 Then
+                ElseIf standardScore > 135 Then
                     _workingMemoryCompositeCentileScore = 99
                 End If
 
@@ -1737,12 +1737,12 @@ Friend Module NormativeResults
 
             If workingMemoryProcessingSpeedConfidenceBandResource.Count > 0 Then
                 Dim med As Double = Double.Parse(workingMemoryProcessingSpeedConfidenceBandResource.First.Value)
-                Dim rsd As Double = Double.Parse(_workingMemoryProcessingSpeedStandardScore.Replace("<", String.Empty).Replace(">", String.Empty))
+                Dim standardScore As Double = Double.Parse(_workingMemoryProcessingSpeedStandardScore.Replace("<", String.Empty).Replace(">", String.Empty))
 
-                If (rsd - med) < 0 Then
-                    _workingMemoryProcessingSpeedConfidenceBand = "0-" & (rsd + med).ToString
+                If (standardScore - med) < 0 Then
+                    _workingMemoryProcessingSpeedConfidenceBand = "0-" & (standardScore + med).ToString
                 Else
-                    _workingMemoryProcessingSpeedConfidenceBand = (rsd - med).ToString & "-" & (rsd + med).ToString
+                    _workingMemoryProcessingSpeedConfidenceBand = (standardScore - med).ToString & "-" & (standardScore + med).ToString
                 End If
 
             Else
@@ -1778,125 +1778,125 @@ Friend Module NormativeResults
 
                 ' A table cell with a decimal point throws in Integer.Parse, and the Catch leaves
                 ' the centile empty.
-                Dim rsd As Integer = Integer.Parse(_workingMemoryProcessingSpeedStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim standardScore As Integer = Integer.Parse(_workingMemoryProcessingSpeedStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
 
-                If rsd < 65 Then
+                If standardScore < 65 Then
                     _workingMemoryProcessingSpeedCentileScore = 1
-                ElseIf rsd >= 65 AndAlso rsd <= 69 Then
+                ElseIf standardScore >= 65 AndAlso standardScore <= 69 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "60")
-                ElseIf rsd >= 70 AndAlso rsd <= 71 Then
+                ElseIf standardScore >= 70 AndAlso standardScore <= 71 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "70")
-                ElseIf rsd >= 72 AndAlso rsd <= 73 Then
+                ElseIf standardScore >= 72 AndAlso standardScore <= 73 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "72")
-                ElseIf rsd = 74 Then
+                ElseIf standardScore = 74 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "74")
-                ElseIf rsd >= 75 AndAlso rsd <= 76 Then
+                ElseIf standardScore >= 75 AndAlso standardScore <= 76 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "75")
-                ElseIf rsd = 77 Then
+                ElseIf standardScore = 77 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "77")
-                ElseIf rsd = 78 Then
+                ElseIf standardScore = 78 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "78")
-                ElseIf rsd = 79 Then
+                ElseIf standardScore = 79 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "79")
-                ElseIf rsd = 80 Then
+                ElseIf standardScore = 80 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "80")
-                ElseIf rsd = 81 Then
+                ElseIf standardScore = 81 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "81")
-                ElseIf rsd = 82 Then
+                ElseIf standardScore = 82 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "82")
-                ElseIf rsd = 83 Then
+                ElseIf standardScore = 83 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "83")
-                ElseIf rsd = 84 Then
+                ElseIf standardScore = 84 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "84")
-                ElseIf rsd = 85 Then
+                ElseIf standardScore = 85 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "85")
-                ElseIf rsd = 86 Then
+                ElseIf standardScore = 86 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "86")
-                ElseIf rsd = 87 Then
+                ElseIf standardScore = 87 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "87")
-                ElseIf rsd = 88 Then
+                ElseIf standardScore = 88 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "88")
-                ElseIf rsd = 89 Then
+                ElseIf standardScore = 89 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "89")
-                ElseIf rsd = 90 Then
+                ElseIf standardScore = 90 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "90")
-                ElseIf rsd = 91 Then
+                ElseIf standardScore = 91 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "91")
-                ElseIf rsd = 92 Then
+                ElseIf standardScore = 92 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "92")
-                ElseIf rsd = 93 Then
+                ElseIf standardScore = 93 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "93")
-                ElseIf rsd = 94 Then
+                ElseIf standardScore = 94 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "94")
-                ElseIf rsd = 95 Then
+                ElseIf standardScore = 95 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "95")
-                ElseIf rsd = 96 Then
+                ElseIf standardScore = 96 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "96")
-                ElseIf rsd = 97 Then
+                ElseIf standardScore = 97 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "97")
-                ElseIf rsd = 98 Then
+                ElseIf standardScore = 98 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "98")
-                ElseIf rsd = 99 Then
+                ElseIf standardScore = 99 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "99")
-                ElseIf rsd = 100 Then
+                ElseIf standardScore = 100 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "100")
-                ElseIf rsd = 101 Then
+                ElseIf standardScore = 101 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "101")
-                ElseIf rsd = 102 Then
+                ElseIf standardScore = 102 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "102")
-                ElseIf rsd = 103 Then
+                ElseIf standardScore = 103 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "103")
-                ElseIf rsd = 104 Then
+                ElseIf standardScore = 104 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "104")
-                ElseIf rsd = 105 Then
+                ElseIf standardScore = 105 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "105")
-                ElseIf rsd = 106 Then
+                ElseIf standardScore = 106 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "106")
-                ElseIf rsd = 107 Then
+                ElseIf standardScore = 107 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "107")
-                ElseIf rsd = 108 Then
+                ElseIf standardScore = 108 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "108")
-                ElseIf rsd = 109 Then
+                ElseIf standardScore = 109 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "109")
-                ElseIf rsd = 110 Then
+                ElseIf standardScore = 110 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "110")
-                ElseIf rsd = 111 Then
+                ElseIf standardScore = 111 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "111")
-                ElseIf rsd = 112 Then
+                ElseIf standardScore = 112 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "112")
-                ElseIf rsd = 113 Then
+                ElseIf standardScore = 113 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "113")
-                ElseIf rsd = 114 Then
+                ElseIf standardScore = 114 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "114")
-                ElseIf rsd = 115 Then
+                ElseIf standardScore = 115 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "115")
-                ElseIf rsd = 116 Then
+                ElseIf standardScore = 116 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "116")
-                ElseIf rsd = 117 Then
+                ElseIf standardScore = 117 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "117")
-                ElseIf rsd = 118 Then
+                ElseIf standardScore = 118 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "118")
-                ElseIf rsd = 119 Then
+                ElseIf standardScore = 119 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "119")
-                ElseIf rsd = 120 Then
+                ElseIf standardScore = 120 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "120")
-                ElseIf rsd = 121 Then
+                ElseIf standardScore = 121 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "121")
-                ElseIf rsd >= 122 AndAlso rsd <= 123 Then
+                ElseIf standardScore >= 122 AndAlso standardScore <= 123 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "122")
-                ElseIf rsd = 124 Then
+                ElseIf standardScore = 124 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "124")
-                ElseIf rsd = 125 Then
+                ElseIf standardScore = 125 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "125")
-                ElseIf rsd >= 126 AndAlso rsd <= 127 Then
+                ElseIf standardScore >= 126 AndAlso standardScore <= 127 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "126")
-                ElseIf rsd >= 128 AndAlso rsd <= 130 Then
+                ElseIf standardScore >= 128 AndAlso standardScore <= 130 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "128")
-                ElseIf rsd >= 131 AndAlso rsd <= 134 Then
+                ElseIf standardScore >= 131 AndAlso standardScore <= 134 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "131")
-                ElseIf rsd = 135 Then
+                ElseIf standardScore = 135 Then
                     _workingMemoryProcessingSpeedCentileScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedCentileScore, "135")
-                ElseIf rsd > 135 Then
+                ElseIf standardScore > 135 Then
                     _workingMemoryProcessingSpeedCentileScore = 99
                 End If
 
