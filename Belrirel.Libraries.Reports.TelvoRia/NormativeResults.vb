@@ -159,12 +159,12 @@ Friend Module NormativeResults
             If wordRecallConfidenceBandResource.Count > 0 Then
                 ' Value must parse as a number. Otherwise Double.Parse throws and the band is left
                 ' empty.
-                Dim med As Double = Double.Parse(wordRecallConfidenceBandResource.ElementAt(0).Value)
+                Dim halfWidth As Double = Double.Parse(wordRecallConfidenceBandResource.ElementAt(0).Value)
                 ' Get raw data and convert it to double.
                 Dim standardScore As Double = Double.Parse(_wordRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
                 ' Get confidence band.
-                Dim lowerBandLimit As String = IIf((standardScore - med) < 0, 0, standardScore - med)
-                Dim upperBandLimit As String = standardScore + med
+                Dim lowerBandLimit As String = IIf((standardScore - halfWidth) < 0, 0, standardScore - halfWidth)
+                Dim upperBandLimit As String = standardScore + halfWidth
                 ' Whole-number inputs give text like "89-101". A fractional half-width carries its
                 ' decimals into both ends of the band.
                 _wordRecallConfidenceBand = lowerBandLimit & "-" & upperBandLimit
@@ -574,12 +574,12 @@ Friend Module NormativeResults
                                                                             Select r).ToList
 
             If patternRecallConfidenceBandResource.Count > 0 Then
-                Dim med As Double = Double.Parse(patternRecallConfidenceBandResource.ElementAt(0).Value)
+                Dim halfWidth As Double = Double.Parse(patternRecallConfidenceBandResource.ElementAt(0).Value)
                 ' Get raw data and convert it to double.
                 Dim standardScore As Double = Double.Parse(_patternRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
                 ' Get confidence band.
-                Dim lowerBandLimit As String = IIf((standardScore - med) < 0, 0, standardScore - med)
-                Dim upperBandLimit As String = standardScore + med
+                Dim lowerBandLimit As String = IIf((standardScore - halfWidth) < 0, 0, standardScore - halfWidth)
+                Dim upperBandLimit As String = standardScore + halfWidth
                 _patternRecallConfidenceBand = lowerBandLimit & "-" & upperBandLimit
 
             Else
@@ -964,12 +964,12 @@ Friend Module NormativeResults
                                                                             Select r).ToList
 
             If countingRecallConfidenceBandResource.Count > 0 Then
-                Dim med As Double = Double.Parse(countingRecallConfidenceBandResource.ElementAt(0).Value)
+                Dim halfWidth As Double = Double.Parse(countingRecallConfidenceBandResource.ElementAt(0).Value)
                 ' Get raw data and convert it to double.
                 Dim standardScore As Double = Double.Parse(_countingRecallStandardScore.Replace(">", String.Empty).Replace("<", String.Empty))
                 ' Get confidence band.
-                Dim lowerBandLimit As String = IIf((standardScore - med) < 0, 0, standardScore - med)
-                Dim upperBandLimit As String = standardScore + med
+                Dim lowerBandLimit As String = IIf((standardScore - halfWidth) < 0, 0, standardScore - halfWidth)
+                Dim upperBandLimit As String = standardScore + halfWidth
                 _countingRecallConfidenceBand = lowerBandLimit & "-" & upperBandLimit
 
             Else
@@ -1354,12 +1354,12 @@ Friend Module NormativeResults
                                                                             Select r).ToList
 
             If workingMemoryCompositeConfidenceBandResource.Count > 0 Then
-                Dim med As Double = Double.Parse(workingMemoryCompositeConfidenceBandResource.First.Value)
+                Dim halfWidth As Double = Double.Parse(workingMemoryCompositeConfidenceBandResource.First.Value)
                 ' Get raw data and convert it to double.
                 Dim standardScore As Double = Double.Parse(_workingMemoryCompositeStandardScore.Replace("<", String.Empty).Replace(">", String.Empty))
                 ' Get confidence band.
-                Dim lowerBandLimit As String = IIf((standardScore - med) < 0, 0, standardScore - med)
-                Dim upperBandLimit As String = standardScore + med
+                Dim lowerBandLimit As String = IIf((standardScore - halfWidth) < 0, 0, standardScore - halfWidth)
+                Dim upperBandLimit As String = standardScore + halfWidth
                 _workingMemoryCompositeConfidenceBand = lowerBandLimit & "-" & upperBandLimit
 
             Else
@@ -1736,13 +1736,13 @@ Friend Module NormativeResults
                                                                              Select r).ToList
 
             If workingMemoryProcessingSpeedConfidenceBandResource.Count > 0 Then
-                Dim med As Double = Double.Parse(workingMemoryProcessingSpeedConfidenceBandResource.First.Value)
+                Dim halfWidth As Double = Double.Parse(workingMemoryProcessingSpeedConfidenceBandResource.First.Value)
                 Dim standardScore As Double = Double.Parse(_workingMemoryProcessingSpeedStandardScore.Replace("<", String.Empty).Replace(">", String.Empty))
 
-                If (standardScore - med) < 0 Then
-                    _workingMemoryProcessingSpeedConfidenceBand = "0-" & (standardScore + med).ToString
+                If (standardScore - halfWidth) < 0 Then
+                    _workingMemoryProcessingSpeedConfidenceBand = "0-" & (standardScore + halfWidth).ToString
                 Else
-                    _workingMemoryProcessingSpeedConfidenceBand = (standardScore - med).ToString & "-" & (standardScore + med).ToString
+                    _workingMemoryProcessingSpeedConfidenceBand = (standardScore - halfWidth).ToString & "-" & (standardScore + halfWidth).ToString
                 End If
 
             Else
