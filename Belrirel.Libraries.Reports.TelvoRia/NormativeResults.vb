@@ -1665,17 +1665,17 @@ Friend Module NormativeResults
             If CDbl(_workingMemoryProcessingSpeedRawScore.Replace("<", String.Empty).Replace(">", String.Empty)) > 1.04 Then
                 _workingMemoryProcessingSpeedStandardScore = "0"
             Else
-                Dim [to] As Integer
+                Dim tableKey As Integer
                 ' Scales the raw score to hundredths and moves an odd value up to the next even
                 ' one, so only even keys are looked up. "0.57" gives 58; "0.62" stays 62.
-                Dim x As Double = CDbl(_workingMemoryProcessingSpeedRawScore) * 100
-                If (CInt(x) Mod 2) = 0 Then
-                    [to] = CInt(x)
+                Dim hundredths As Double = CDbl(_workingMemoryProcessingSpeedRawScore) * 100
+                If (CInt(hundredths) Mod 2) = 0 Then
+                    tableKey = CInt(hundredths)
                 Else
-                    [to] = CInt(x + 1)
+                    tableKey = CInt(hundredths + 1)
                 End If
-                If [to] > 104 Then
-                    [to] = 999
+                If tableKey > 104 Then
+                    tableKey = 999
                 End If
 
                 ' The filter runs in memory over the whole Resources table. AndAlso stops CDbl
@@ -1684,7 +1684,7 @@ Friend Module NormativeResults
                 ' score.
                 Dim workingMemoryProcessingSpeedStandardScoreResource As List(Of Resource) = (From r In _database.Resources.ToList
                                                                         Where r.Name = "TelvoRia.WorkingMemoryProcessingSpeed.StandardScore" _
-                                                                        AndAlso CDbl(r.Value) = [to]
+                                                                        AndAlso CDbl(r.Value) = tableKey
                                                                         Select r).ToList
 
                 If workingMemoryProcessingSpeedStandardScoreResource.Count > 0 Then
