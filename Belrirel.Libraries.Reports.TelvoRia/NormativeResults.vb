@@ -1968,7 +1968,7 @@ Friend Module NormativeResults
     ''' <summary>
     ''' Raw score = log10 of the Counting Recall part-1 average timing divided by its percent
     ''' correct, formatted "0.00". Both values come from the last Counting Recall result of the
-    ''' test. Because a / b divides as Double, 2000 and 80 give log10(25) = 1.3979, stored as
+    ''' test. Because / divides as Double, 2000 and 80 give log10(25) = 1.3979, stored as
     ''' "1.40". Empty or non-numeric text throws in CInt, and the Catch leaves the field empty. Run
     ''' it before the processing speed standard score and age equivalent.
     ''' </summary>
@@ -1977,8 +1977,8 @@ Friend Module NormativeResults
         Try
 
             ' Define variables.
-            Dim a As Integer = 0
-            Dim b As Integer = 0
+            Dim averageTiming As Integer = 0
+            Dim percentCorrect As Integer = 0
 
             ' Get raw data.
             Dim workingMemoryProcessingSpeedRawScoreResults As List(Of Result) = (From r In _database.Results.ToList
@@ -1996,15 +1996,15 @@ Friend Module NormativeResults
             ' Get the last raw score data.
             _workingMemoryProcessingSpeedRawScore = workingMemoryProcessingSpeedRawScoreResults.Last.Data
             _workingMemoryProcessingSpeedRawScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedRawScore, "COUNTING_PART_1_AVERAGE_TIMINGS")
-            a = CInt(_workingMemoryProcessingSpeedRawScore)
+            averageTiming = CInt(_workingMemoryProcessingSpeedRawScore)
             ' The field doubles as scratch space. Data is read again so that the second key is
             ' looked up in the full record, not in the timing value just extracted.
             _workingMemoryProcessingSpeedRawScore = workingMemoryProcessingSpeedRawScoreResults.Last.Data
             _workingMemoryProcessingSpeedRawScore = GetPipeSeparatedValue(_workingMemoryProcessingSpeedRawScore, "COUNTING_PERCENT_CORRECT")
-            b = CInt(_workingMemoryProcessingSpeedRawScore)
+            percentCorrect = CInt(_workingMemoryProcessingSpeedRawScore)
 
             ' Compute processing speed raw score.
-            _workingMemoryProcessingSpeedRawScore = Format((Math.Log10(a / b)), "0.00")
+            _workingMemoryProcessingSpeedRawScore = Format((Math.Log10(averageTiming / percentCorrect)), "0.00")
 
         Catch ex As Exception
 
