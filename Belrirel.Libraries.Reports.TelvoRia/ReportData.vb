@@ -809,23 +809,23 @@ Partial Public Class ReportData
         End If
         Try
             'Now we have the standard score for this result, process it. 
-            Dim percentile = (From r In _context.Resources.ToList
+            Dim confidenceBandRow = (From r In _context.Resources.ToList
                               Where r.Name = "TelvoRia.CountingRecall.ConfidenceBand"
                               Select r).SingleOrDefault
 
-            If Not IsNothing(percentile) Then
+            If Not IsNothing(confidenceBandRow) Then
                 ' The half-width comes from the resource's Value. The band is the standard score
                 ' plus and minus that half-width, with the lower end held at 0, and any ">" or "<"
                 ' is removed first. For example, 95 with a half-width of 8 gives "87-103", and
                 ' ">130" gives "122-138".
-                Dim ct = Double.Parse(percentile.Value)
-                Dim csStandardScore As Double = Double.Parse(_testResult.NormativeResults.StandardScore.CountingRecall.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim halfWidth = Double.Parse(confidenceBandRow.Value)
+                Dim standardScore As Double = Double.Parse(_testResult.NormativeResults.StandardScore.CountingRecall.Replace(">", String.Empty).Replace("<", String.Empty))
                 ' IIf evaluates both branches and returns Object, which is turned into text here.
                 ' Numbers are written in the current culture, so a half-width of 7.5 gives
                 ' "87.5-102.5".
-                Dim cscomparedvalue1 As String = IIf(csStandardScore - ct < 0, 0, csStandardScore - ct)
-                Dim cscomparedvalue2 As String = csStandardScore + ct
-                Return cscomparedvalue1 & "-" & cscomparedvalue2
+                Dim lowerBandLimit As String = IIf(standardScore - halfWidth < 0, 0, standardScore - halfWidth)
+                Dim upperBandLimit As String = standardScore + halfWidth
+                Return lowerBandLimit & "-" & upperBandLimit
             Else
                 Return "N/A"
             End If
@@ -992,16 +992,16 @@ Partial Public Class ReportData
         End If
         Try
             'Now we have the standard score for this result, process it. 
-            Dim percentile = (From r In _context.Resources.ToList
+            Dim confidenceBandRow = (From r In _context.Resources.ToList
                               Where r.Name = "TelvoRia.PatternRecall.ConfidenceBand"
                               Select r).SingleOrDefault
 
-            If Not IsNothing(percentile) Then
-                Dim ct = Double.Parse(percentile.Value)
-                Dim csStandardScore As Double = Double.Parse(_testResult.NormativeResults.StandardScore.PatternRecall.Replace(">", String.Empty).Replace("<", String.Empty))
-                Dim cscomparedvalue1 As String = IIf(csStandardScore - ct < 0, 0, csStandardScore - ct)
-                Dim cscomparedvalue2 As String = csStandardScore + ct
-                Return cscomparedvalue1 & "-" & cscomparedvalue2
+            If Not IsNothing(confidenceBandRow) Then
+                Dim halfWidth = Double.Parse(confidenceBandRow.Value)
+                Dim standardScore As Double = Double.Parse(_testResult.NormativeResults.StandardScore.PatternRecall.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim lowerBandLimit As String = IIf(standardScore - halfWidth < 0, 0, standardScore - halfWidth)
+                Dim upperBandLimit As String = standardScore + halfWidth
+                Return lowerBandLimit & "-" & upperBandLimit
             Else
                 Return "N/A"
             End If
@@ -1177,16 +1177,16 @@ Partial Public Class ReportData
                 Return "N/A"  'This can not be calculated on an N/A standard score.
             End If
             'Now we have the standard score for this result, process it. 
-            Dim percentile = (From r In _context.Resources.ToList
+            Dim confidenceBandRow = (From r In _context.Resources.ToList
                               Where r.Name = "TelvoRia.WordRecall.ConfidenceBand"
                               Select r).SingleOrDefault
 
-            If Not IsNothing(percentile) Then
-                Dim ct = Double.Parse(percentile.Value)
-                Dim csStandardScore As Double = Double.Parse(_testResult.NormativeResults.StandardScore.WordRecall.Replace(">", String.Empty).Replace("<", String.Empty))
-                Dim cscomparedvalue1 As String = IIf(csStandardScore - ct < 0, 0, csStandardScore - ct)
-                Dim cscomparedvalue2 As String = csStandardScore + ct
-                Return cscomparedvalue1 & "-" & cscomparedvalue2
+            If Not IsNothing(confidenceBandRow) Then
+                Dim halfWidth = Double.Parse(confidenceBandRow.Value)
+                Dim standardScore As Double = Double.Parse(_testResult.NormativeResults.StandardScore.WordRecall.Replace(">", String.Empty).Replace("<", String.Empty))
+                Dim lowerBandLimit As String = IIf(standardScore - halfWidth < 0, 0, standardScore - halfWidth)
+                Dim upperBandLimit As String = standardScore + halfWidth
+                Return lowerBandLimit & "-" & upperBandLimit
             Else
                 Return "N/A"
             End If
@@ -1347,15 +1347,15 @@ Partial Public Class ReportData
         End If
         Try
             'Now we have the standard score for this result, process it. 
-            Dim percentile = (From r In _context.Resources.ToList
+            Dim confidenceBandRow = (From r In _context.Resources.ToList
                               Where r.Name = "TelvoRia.WorkingMemoryComposite.ConfidenceBand"
                               Select r).SingleOrDefault
-            If Not IsNothing(percentile) Then
-                Dim ct = Double.Parse(percentile.Value)
-                Dim csStandardScore As Double = Double.Parse(_testResult.NormativeResults.StandardScore.WorkingMemoryComposite.Replace("<", String.Empty).Replace(">", String.Empty))
-                Dim cscomparedvalue1 As String = IIf(csStandardScore - ct < 0, 0, csStandardScore - ct)
-                Dim cscomparedvalue2 As String = csStandardScore + ct
-                Return cscomparedvalue1 & "-" & cscomparedvalue2
+            If Not IsNothing(confidenceBandRow) Then
+                Dim halfWidth = Double.Parse(confidenceBandRow.Value)
+                Dim standardScore As Double = Double.Parse(_testResult.NormativeResults.StandardScore.WorkingMemoryComposite.Replace("<", String.Empty).Replace(">", String.Empty))
+                Dim lowerBandLimit As String = IIf(standardScore - halfWidth < 0, 0, standardScore - halfWidth)
+                Dim upperBandLimit As String = standardScore + halfWidth
+                Return lowerBandLimit & "-" & upperBandLimit
             Else
                 Return "N/A"
             End If
@@ -1523,20 +1523,20 @@ Partial Public Class ReportData
         End If
         Try
             'Now we have the standard score for this result, process it. 
-            Dim percentile = (From r In _context.Resources.ToList
+            Dim confidenceBandRow = (From r In _context.Resources.ToList
                               Where r.Name = "TelvoRia.WorkingMemoryProcessingSpeed.ConfidenceBand"
                               Select r).SingleOrDefault
-            If Not IsNothing(percentile) Then
+            If Not IsNothing(confidenceBandRow) Then
                 ' The processing-speed band follows the same rule. A blank or non-numeric Value
                 ' makes Double.Parse throw, and here a failure returns "N/A" rather than "Error".
-                Dim ct = Double.Parse(percentile.Value)
-                Dim csStandardScore As Double = Double.Parse(_testResult.NormativeResults.StandardScore.WorkingMemoryProcessingSpeed.Replace("<", String.Empty).Replace(">", String.Empty))
-                Dim cscomparedvalue1 = csStandardScore - ct
-                Dim cscomparedvalue2 = csStandardScore + ct
-                If cscomparedvalue1 < 0 Then
-                    Return "0-" & (cscomparedvalue2).ToString
+                Dim halfWidth = Double.Parse(confidenceBandRow.Value)
+                Dim standardScore As Double = Double.Parse(_testResult.NormativeResults.StandardScore.WorkingMemoryProcessingSpeed.Replace("<", String.Empty).Replace(">", String.Empty))
+                Dim lowerBandLimit = standardScore - halfWidth
+                Dim upperBandLimit = standardScore + halfWidth
+                If lowerBandLimit < 0 Then
+                    Return "0-" & (upperBandLimit).ToString
                 Else
-                    Return (cscomparedvalue1).ToString & "-" & (cscomparedvalue2).ToString
+                    Return (lowerBandLimit).ToString & "-" & (upperBandLimit).ToString
                 End If
             Else
                 Return "N/A"
