@@ -285,16 +285,16 @@ Partial Public Class ReportData
             Dim result = (From r In _context.Results.ToList
                           Where r.Name = "Counting Recall" AndAlso r.TestId = _testResult.TestIdentifier
                           Select r).SingleOrDefault
-            Dim inns As Double, ins As Double
+            Dim milliseconds As Double, seconds As Double
             If Not IsNothing(result) Then
                 ' The Counting Recall time is the sum of the part 1 and part 2 averages, in
                 ' milliseconds. For example, 1500 + 2250 = 3750 ms, shown as 3.75 seconds. A sum
                 ' of zero or less gives "Error".
-                inns = Double.Parse(GetPipeSeparatedValue(result.Data, "COUNTING_PART_1_AVERAGE_TIMINGS")) + Double.Parse(GetPipeSeparatedValue(result.Data, "COUNTING_PART_2_AVERAGE_TIMINGS"))
-                If inns > 0 Then
-                    ins = inns / 1000
+                milliseconds = Double.Parse(GetPipeSeparatedValue(result.Data, "COUNTING_PART_1_AVERAGE_TIMINGS")) + Double.Parse(GetPipeSeparatedValue(result.Data, "COUNTING_PART_2_AVERAGE_TIMINGS"))
+                If milliseconds > 0 Then
+                    seconds = milliseconds / 1000
                     ' Math.Round rounds half to even by default, so 2.125 gives 2.12.
-                    Return Math.Round(ins, 2).ToString
+                    Return Math.Round(seconds, 2).ToString
                 Else
                     Return "Error"
                 End If
@@ -434,12 +434,12 @@ Partial Public Class ReportData
             Dim result = (From r In _context.Results.ToList
                           Where r.TestId = _testResult.TestIdentifier AndAlso r.Name = "Pattern Recall"
                           Select r).SingleOrDefault
-            Dim inns As Double, ins As Double
+            Dim milliseconds As Double, seconds As Double
             If Not IsNothing(result) Then
-                inns = Double.Parse(GetPipeSeparatedValue(result.Data, "PATTERNS_AVERAGE_TIMINGS"))
-                If inns > 0 Then
-                    ins = inns / 1000
-                    Return Math.Round(ins, 2).ToString
+                milliseconds = Double.Parse(GetPipeSeparatedValue(result.Data, "PATTERNS_AVERAGE_TIMINGS"))
+                If milliseconds > 0 Then
+                    seconds = milliseconds / 1000
+                    Return Math.Round(seconds, 2).ToString
                 Else
                     Return "Error"
                 End If
@@ -560,13 +560,13 @@ Partial Public Class ReportData
             Dim result = (From r In _context.Results.ToList
                           Where r.TestId = _testResult.TestIdentifier AndAlso r.Name = "Word Recall"
                           Select r).SingleOrDefault
-            Dim inns As Double, ins As Double
+            Dim milliseconds As Double, seconds As Double
             If Not IsNothing(result) Then
-                inns = Double.Parse(GetPipeSeparatedValue(result.Data, "WORDS_AVERAGE_TIMINGS"))
+                milliseconds = Double.Parse(GetPipeSeparatedValue(result.Data, "WORDS_AVERAGE_TIMINGS"))
 
                 ' Word Recall has no zero check, so an average of 0 ms is shown as "0".
-                ins = inns / 1000
-                Return Math.Round(ins, 2).ToString
+                seconds = milliseconds / 1000
+                Return Math.Round(seconds, 2).ToString
             Else
                 Return "N/A"
             End If
