@@ -112,16 +112,16 @@ Partial Public Class ReportData
             ' ends in "Error".
             Dim d As Date = Date.MinValue + diff
 
-            Dim st As Short, Months As Short, Days As Short
+            Dim years As Short, Months As Short, Days As Short
 
             ' Whole years count complete 365-day periods, and the months come from adding the same
             ' span to Date.MinValue. For example, 3000 days give 8 years, and Date.MinValue plus
             ' 3000 days is 20 March of year 9. So Months is 2 and the result is "8:2".
-            st = CShort((diff.Days - diff.Days Mod 365) / 365)
+            years = CShort((diff.Days - diff.Days Mod 365) / 365)
             Months = d.Month - 1
             Days = d.Day - 1
 
-            Return st.ToString & ":" & Months.ToString
+            Return years.ToString & ":" & Months.ToString
 
         Catch ex As Exception
             Return "Error"
@@ -144,13 +144,13 @@ Partial Public Class ReportData
             diff = dateNow2 - dateRaised
             Dim d As Date = Date.MinValue + diff
 
-            Dim st As Short, Months As Short, Days As Short
-            st = CShort((diff.Days - diff.Days Mod 365) / 365)
+            Dim years As Short, Months As Short, Days As Short
+            years = CShort((diff.Days - diff.Days Mod 365) / 365)
             Months = d.Month - 1
             Days = d.Day - 1
             ' This is the total age in months. For example, 8 years 2 months gives 8 × 12 + 2 =
             ' 98, which falls in "8:0-8:5".
-            Months = Months + (st * 12)
+            Months = Months + (years * 12)
 
             ' The checks run top to bottom, and the first one Between accepts wins. The returned
             ' texts are used as column keys in the standard score Data, so they must match those
@@ -1110,16 +1110,16 @@ Partial Public Class ReportData
     ''' </summary>
     Public Function StudentTestAge(ByVal dob As Date, ByVal testDate As Date) As String
         Dim dateRaised As Date, dateNow As Date
-        Dim diff As TimeSpan, d As Date, st As Short, Months As Short, Days As Short
+        Dim diff As TimeSpan, d As Date, years As Short, Months As Short, Days As Short
 
         dateRaised = dob
         dateNow = testDate
         diff = dateNow - dateRaised
         d = Date.MinValue + diff
-        st = CShort((diff.Days - diff.Days Mod 365) / 365)
+        years = CShort((diff.Days - diff.Days Mod 365) / 365)
         Months = d.Month - 1
         Days = d.Day - 1
-        Return st.ToString("#0") + ":" + Months.ToString("#0")
+        Return years.ToString("#0") + ":" + Months.ToString("#0")
     End Function
 
     Public Function PatternRecallTestAge() As String
