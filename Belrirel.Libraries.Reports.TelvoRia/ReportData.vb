@@ -1692,12 +1692,12 @@ Partial Public Class ReportData
     ''' </summary>
     Public Function AssessorsComments() As String
         Try
-            ' The Tests query runs in the database. An unknown test leaves pscomment Nothing, so
+            ' The Tests query runs in the database. An unknown test Id leaves test Nothing, so
             ' the next line throws and "Error" is returned.
-            Dim pscomment = (From t In _context.Tests
+            Dim test = (From t In _context.Tests
                              Where t.Id = _testResult.TestIdentifier
                              Select t).SingleOrDefault
-            Return GetPipeSeparatedValue(pscomment.Data, "CommentBox1")
+            Return GetPipeSeparatedValue(test.Data, "CommentBox1")
         Catch ex As Exception
             Return "Error"
         End Try
@@ -1705,10 +1705,10 @@ Partial Public Class ReportData
 
     Public Function AssessorsCommentsPage1() As String
         Try
-            Dim pscomment = (From t In _context.Tests
+            Dim test = (From t In _context.Tests
                              Where t.Id = _testResult.TestIdentifier
                              Select t).SingleOrDefault
-            Return GetPipeSeparatedValue(pscomment.Data, "CommentBox1")
+            Return GetPipeSeparatedValue(test.Data, "CommentBox1")
         Catch ex As Exception
             Return "Error"
         End Try
@@ -1716,10 +1716,10 @@ Partial Public Class ReportData
 
     Public Function AssessorsCommentsPage2() As String
         Try
-            Dim pscomment = (From t In _context.Tests
+            Dim test = (From t In _context.Tests
                              Where t.Id = _testResult.TestIdentifier
                              Select t).SingleOrDefault
-            Return GetPipeSeparatedValue(pscomment.Data, "CommentBox2")
+            Return GetPipeSeparatedValue(test.Data, "CommentBox2")
         Catch ex As Exception
             Return "Error"
         End Try
