@@ -185,7 +185,7 @@ Public Class HistoricalResultsProfile
 
         ' The saved state must be restored before returning, otherwise every later drawing on the
         ' page, including the next bars, would be rotated.
-        Dim point = graphics.Save()
+        Dim state = graphics.Save()
         Dim angle As Single = -90
         graphics.RotateTransform(angle)
 
@@ -198,7 +198,7 @@ Public Class HistoricalResultsProfile
             End If
         End If
 
-        graphics.Restore(point)
+        graphics.Restore(state)
     End Sub
 
     ''' <summary>
@@ -374,7 +374,7 @@ Public Class HistoricalResultsProfile
         _pdfHelper.DrawTextMultilineCentred(graphics, "Composite", pdfFont, textBrush, New PdfRectangle(399, 500, 75, 30))
         _pdfHelper.DrawTextMultilineCentred(graphics, "Processing|Speed", pdfFont, textBrush, New PdfRectangle(477, 500, 75, 30))
 
-        Dim point = graphics.Save()
+        Dim state = graphics.Save()
         Dim angle As Single = -90
         graphics.RotateTransform(angle)
 
@@ -384,7 +384,7 @@ Public Class HistoricalResultsProfile
         yPosition = 120
         graphics.DrawString("Standard Score", pdfFont, textBrush, New PointF(xPosition, yPosition))
 
-        graphics.Restore(point)
+        graphics.Restore(state)
 
         Dim testCount As Byte = 1
         Dim standardScores As ReportData.StandardScore
