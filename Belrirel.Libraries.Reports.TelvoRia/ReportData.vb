@@ -382,32 +382,32 @@ Partial Public Class ReportData
         Try
             ' The time-descriptor row is chosen by a Value equal to _testResult.AgeBand. If the
             ' band has no row, "N/A" is returned before the result is read.
-            Dim td = (From r In _context.Resources.ToList
+            Dim timeDescriptorRow = (From r In _context.Resources.ToList
                       Where r.Name = "TelvoRia.CountingRecall.TimeDescriptors" AndAlso r.Value = _testResult.AgeBand
                       Select r).SingleOrDefault
-            If Not IsNothing(td) Then
+            If Not IsNothing(timeDescriptorRow) Then
                 Dim countingRecall = (From r In _context.Results.ToList
                                       Where r.Name = "Counting Recall" AndAlso r.TestId = _testResult.TestIdentifier
                                       Select r).SingleOrDefault
                 If Not IsNothing(countingRecall) Then
-                    Dim av_t As Double
+                    Dim averageTime As Double
                     ' This uses the same part 1 plus part 2 sum as CountingRecallAverageTimings
                     ' but unrounded. So a time shown as 3.75 can fall on either side of a limit of
                     ' 3.75.
-                    av_t = (CDbl(GetPipeSeparatedValue(countingRecall.Data, "COUNTING_PART_1_AVERAGE_TIMINGS")) / 1000) + (CDbl(GetPipeSeparatedValue(countingRecall.Data, "COUNTING_PART_2_AVERAGE_TIMINGS")) / 1000)
+                    averageTime = (CDbl(GetPipeSeparatedValue(countingRecall.Data, "COUNTING_PART_1_AVERAGE_TIMINGS")) / 1000) + (CDbl(GetPipeSeparatedValue(countingRecall.Data, "COUNTING_PART_2_AVERAGE_TIMINGS")) / 1000)
 
                     ' Double.Parse and CDbl use the current culture, so the stored limits must be
                     ' written with its decimal separator.
-                    Dim lLAvg As Double = Double.Parse(GetPipeSeparatedValue(td.Data, "Lower Limit of Average"))
-                    Dim uLAvg As Double = Double.Parse(GetPipeSeparatedValue(td.Data, "Upper Limit of Average"))
+                    Dim lowerLimit As Double = Double.Parse(GetPipeSeparatedValue(timeDescriptorRow.Data, "Lower Limit of Average"))
+                    Dim upperLimit As Double = Double.Parse(GetPipeSeparatedValue(timeDescriptorRow.Data, "Upper Limit of Average"))
 
                     ' Times below the lower limit are "(fast)" and times above the upper limit are
                     ' "(slow)". Both limits themselves count as "(avg)". The limits are in
                     ' seconds, matching the milliseconds ÷ 1000 above.
-                    Select Case av_t
-                        Case Is < lLAvg
+                    Select Case averageTime
+                        Case Is < lowerLimit
                             Return "(fast)"
-                        Case Is > uLAvg
+                        Case Is > upperLimit
                             Return "(slow)"
                         Case Else
                             Return "(avg)"
@@ -516,24 +516,24 @@ Partial Public Class ReportData
     Public Function PatternRecallTimeDescriptors() As String
         Try
 
-            Dim td = (From r In _context.Resources.ToList
+            Dim timeDescriptorRow = (From r In _context.Resources.ToList
                       Where r.Name = "TelvoRia.PatternRecall.TimeDescriptors" AndAlso r.Value = _testResult.AgeBand
                       Select r).SingleOrDefault
-            If Not IsNothing(td) Then
+            If Not IsNothing(timeDescriptorRow) Then
                 Dim patternRecall = (From r In _context.Results.ToList
                                      Where r.Name = "Pattern Recall" AndAlso r.TestId = _testResult.TestIdentifier
                                      Select r).SingleOrDefault
                 If Not IsNothing(patternRecall) Then
-                    Dim av_t As Double
-                    av_t = CDbl(GetPipeSeparatedValue(patternRecall.Data, "PATTERNS_AVERAGE_TIMINGS")) / 1000
+                    Dim averageTime As Double
+                    averageTime = CDbl(GetPipeSeparatedValue(patternRecall.Data, "PATTERNS_AVERAGE_TIMINGS")) / 1000
 
-                    Dim lLAvg As Double = CDbl(GetPipeSeparatedValue(td.Data, "Lower Limit of Average"))
-                    Dim uLAvg As Double = CDbl(GetPipeSeparatedValue(td.Data, "Upper Limit of Average"))
+                    Dim lowerLimit As Double = CDbl(GetPipeSeparatedValue(timeDescriptorRow.Data, "Lower Limit of Average"))
+                    Dim upperLimit As Double = CDbl(GetPipeSeparatedValue(timeDescriptorRow.Data, "Upper Limit of Average"))
 
-                    Select Case av_t
-                        Case Is < lLAvg
+                    Select Case averageTime
+                        Case Is < lowerLimit
                             Return "(fast)"
-                        Case Is > uLAvg
+                        Case Is > upperLimit
                             Return "(slow)"
                         Case Else
                             Return "(avg)"
@@ -637,22 +637,22 @@ Partial Public Class ReportData
 
     Public Function WordRecallTimeDescriptors() As String
         Try
-            Dim td = (From r In _context.Resources.ToList
+            Dim timeDescriptorRow = (From r In _context.Resources.ToList
                       Where r.Name = "TelvoRia.WordRecall.TimeDescriptors" AndAlso r.Value = _testResult.AgeBand
                       Select r).SingleOrDefault
-            If Not IsNothing(td) Then
+            If Not IsNothing(timeDescriptorRow) Then
                 Dim wordRecall = (From r In _context.Results.ToList
                                   Where r.Name = "Word Recall" AndAlso r.TestId = _testResult.TestIdentifier
                                   Select r).SingleOrDefault
                 If Not IsNothing(wordRecall) Then
-                    Dim av_t As Double
-                    av_t = CDbl(GetPipeSeparatedValue(wordRecall.Data, "WORDS_AVERAGE_TIMINGS")) / 1000
-                    Dim lLAvg As Double = CDbl(GetPipeSeparatedValue(td.Data, "Lower Limit of Average"))
-                    Dim uLAvg As Double = CDbl(GetPipeSeparatedValue(td.Data, "Upper Limit of Average"))
-                    Select Case av_t
-                        Case Is < lLAvg
+                    Dim averageTime As Double
+                    averageTime = CDbl(GetPipeSeparatedValue(wordRecall.Data, "WORDS_AVERAGE_TIMINGS")) / 1000
+                    Dim lowerLimit As Double = CDbl(GetPipeSeparatedValue(timeDescriptorRow.Data, "Lower Limit of Average"))
+                    Dim upperLimit As Double = CDbl(GetPipeSeparatedValue(timeDescriptorRow.Data, "Upper Limit of Average"))
+                    Select Case averageTime
+                        Case Is < lowerLimit
                             Return "(fast)"
-                        Case Is > uLAvg
+                        Case Is > upperLimit
                             Return "(slow)"
                         Case Else
                             Return "(avg)"
