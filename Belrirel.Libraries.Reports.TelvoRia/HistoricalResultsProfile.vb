@@ -172,15 +172,15 @@ Public Class HistoricalResultsProfile
         ' top.
         Select Case testItem
             Case StandardScore.WordRecall
-                y = CSng(160 + (testNumber * 15))
+                y = 160 + (testNumber * 15)
             Case StandardScore.PatternRecall
-                y = CSng(239 + (testNumber * 15))
+                y = 239 + (testNumber * 15)
             Case StandardScore.CountingRecall
-                y = CSng(317 + (testNumber * 15))
+                y = 317 + (testNumber * 15)
             Case StandardScore.WorkingMemoryComposite
-                y = CSng(395 + (testNumber * 15))
+                y = 395 + (testNumber * 15)
             Case StandardScore.WorkingMemoryProcessingSpeed
-                y = CSng(473 + (testNumber * 15))
+                y = 473 + (testNumber * 15)
         End Select
 
         ' The saved state must be restored before returning, otherwise every later drawing on the
